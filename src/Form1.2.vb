@@ -159,7 +159,7 @@ Partial Public Class Form1
         Dim installnet As Boolean = False
         ' InStr matches substrings. "v4.5" is already matched by "v4", and "v5.5" by "v5". Any
         ' entry containing one of these sets installnet.
-        For Each f In ezencrypt.version()
+        For Each f As String In ezencrypt.version()
             If InStr(f, "v3.5") > 0 Then installnet = True
             If InStr(f, "v4") > 0 Then installnet = True
             If InStr(f, "v4.5") > 0 Then installnet = True

@@ -181,7 +181,7 @@ Partial Public Class Form1
     End Sub
     Public Sub populatelist()
         Dim ConsoleApp As Process
-        Dim FFMPEGstr As String = "ffmpeg.exe "
+        Dim FFMPEGstr As String = "ffmpeg.exe"
         ConsoleApp = New Process
         With ConsoleApp
             .StartInfo.WindowStyle = ProcessWindowStyle.Hidden
@@ -355,7 +355,7 @@ Partial Public Class Form1
         CMDSTR_AVCONVERT = FFPEGPARM5 & " -i " & Chr(34) & readsource & "\" & readName & readtype & Chr(34) & " -y -qscale 1 " & FFMPEGPARM4 & " " & Chr(34) & readpath & "\" & readName & "." & formatval & Chr(34)
         Try
             Dim ConsoleEXE As String = String.Empty
-            ConsoleEXE = "ffmpeg.exe "
+            ConsoleEXE = "ffmpeg.exe"
             With READconsoleApp
                 .StartInfo.WindowStyle = ProcessWindowStyle.Hidden
                 .StartInfo.CreateNoWindow = True

@@ -184,7 +184,7 @@ Partial Public Class Form1
         ' The link text doubles as the state. When it reads "Common Formats", a click fills the
         ' filtered list and flips the text to "All Formats".
         If commonfilter.Text = "Common Formats" Then
-            Dim str As String = "ffmpeg.exe "
+            Dim str As String = "ffmpeg.exe"
             Dim oProcess As New Process()
             With oProcess
                 .StartInfo.WindowStyle = ProcessWindowStyle.Hidden
@@ -229,7 +229,7 @@ Partial Public Class Form1
             commonfilter.Text = "All Formats"
         Else
             MediaFormat.Items.Clear()
-            Dim str As String = "ffmpeg.exe "
+            Dim str As String = "ffmpeg.exe"
             Dim oProcess As New Process()
             With oProcess
                 .StartInfo.WindowStyle = ProcessWindowStyle.Hidden

@@ -116,7 +116,7 @@ Partial Public Class Form1
 
             clearfields()
 
-            Dim audfind As String = "atomicparsley "
+            Dim audfind As String = "atomicparsley"
             Dim p As New Process
             With p
                 .StartInfo.WindowStyle = ProcessWindowStyle.Hidden
