@@ -1,0 +1,64 @@
+Imports System.Reflection
+Imports Microsoft.Win32
+
+''' <summary>
+''' Runs the program's own code the way the program joins it: a Form1 on this thread, its private
+''' handlers called by name, and every message box it opens answered and kept for the test to read.
+''' </summary>
+Public Class Program
+    Public ReadOnly Form As Form1
+    Public ReadOnly Messages As New List(Of String)
+    Private WithEvents answer As New Timer With {.Interval = 150}
+    Public Property Reply As DialogResult = DialogResult.OK
+
+    Public Sub New(Optional ByVal firstRun As Boolean = False)
+        If firstRun Then Registry.CurrentUser.DeleteSubKeyTree("SOFTWARE\OWL2", False)
+        Form = New Form1()
+        answer.Start()
+    End Sub
+
+    Public Shared ReadOnly Property Folder As String = Application.StartupPath
+
+    ''' <summary>Calls a member of Form1, public or not, with the given arguments.</summary>
+    Public Function [Call](ByVal name As String, ParamArray args() As Object) As Object
+        Return GetType(Form1).GetMethod(name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).Invoke(Form, args)
+    End Function
+
+    Public Function Field(ByVal name As String) As Object
+        Return GetType(Form1).GetField(name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).GetValue(Form)
+    End Function
+
+    Public Sub SetField(ByVal name As String, ByVal value As Object)
+        GetType(Form1).GetField(name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).SetValue(Form, value)
+    End Sub
+
+    ''' <summary>Lets the form's pending events and timers run for the given time.</summary>
+    Public Sub Wait(ByVal milliseconds As Integer)
+        Dim until As Date = Now.AddMilliseconds(milliseconds)
+        While Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+    End Sub
+
+    Private Sub answer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles answer.Tick
+        For Each open As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+            If open.Modal AndAlso open IsNot Form Then
+                ' Mono's message box draws its text itself and keeps it in msgbox_text.
+                Dim text As FieldInfo = open.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
+                Messages.Add(open.Text & ": " & If(text Is Nothing, "", CStr(text.GetValue(open))))
+                open.DialogResult = Reply
+            End If
+        Next
+    End Sub
+
+    ''' <summary>A media file made by ffmpeg from its lavfi sources, e.g. "testsrc=d=2:s=320x240".</summary>
+    Public Shared Function MakeMedia(ByVal path As String, ByVal ParamArray inputs() As String) As String
+        Directory.CreateDirectory(IO.Path.GetDirectoryName(path))
+        Dim args As String = "-v quiet -y" & String.Concat(inputs.Select(Function(i) " -f lavfi -i " & i)) & " -shortest """ & path & """"
+        Using p As Process = Process.Start(New ProcessStartInfo("ffmpeg", args) With {.UseShellExecute = False})
+            p.WaitForExit()
+        End Using
+        Return path
+    End Function
+End Class
