@@ -12,7 +12,7 @@ Partial Public Class Form1
 
         ' Height is 1.5 times the source: the original on top, then room for half the flipped
         ' image, which is all the row loop fills.
-        Dim resized As New Bitmap(img.Width, CInt(img.Height * 1.5), System.Drawing.Imaging.PixelFormat.Format64bppPArgb)
+        Dim resized As New Bitmap(img.Width, CInt(img.Height * 1.5), System.Drawing.Imaging.PixelFormat.Format32bppPArgb)
         Dim b As New LinearGradientBrush(New Rectangle(0, 0, (img.Width) + 10, Me.Height), Color.Transparent, Rcolor, LinearGradientMode.Vertical)
         Dim g As Graphics = Graphics.FromImage(resized)
         Dim imgBitmap As Bitmap = img

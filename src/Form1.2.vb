@@ -353,7 +353,7 @@ Partial Public Class Form1
             Catch
             End Try
 
-            Dim SApp As Object = Activator.CreateInstance(Type.GetTypeFromProgID("Shell.Application"))
+            Dim SApp As Object = CreateObject("Shell.Application")
             Dim fol As Object = SApp.NameSpace(appstart + "\skin")
             Dim rar As Object
             ' The skin archive is renamed to .zip so the Windows shell opens it as a zipped

@@ -1,6 +1,8 @@
 Imports System.Reflection
 Imports Microsoft.Win32
 
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Runs the program's own code the way the program joins it: a Form1 on this thread, its private
 ''' handlers called by name, and every message box it opens answered and kept for the test to read.
@@ -10,10 +12,14 @@ Public Class Program
     Public ReadOnly Messages As New List(Of String)
     Private WithEvents answer As New Timer With {.Interval = 150}
     Public Property Reply As DialogResult = DialogResult.OK
+    Private Shared latest As Program
 
     Public Sub New(Optional ByVal firstRun As Boolean = False)
         If firstRun Then Registry.CurrentUser.DeleteSubKeyTree("SOFTWARE\OWL2", False)
         Form = New Form1()
+        ' One program answers the message boxes at a time: the one made last.
+        If latest IsNot Nothing Then latest.answer.Stop()
+        latest = Me
         answer.Start()
     End Sub
 
