@@ -343,7 +343,7 @@ Partial Public Class Form1
         If skinreply = vbYes Then
 
             'DELETE THE SKIN DIRECTORY
-            Dim container As String = appstart + "\skin"
+            Dim container As String = appstart + "\Skin"
             Try
                 ' Existing .skf files are removed first, so the extraction below does not run into
                 ' files that already exist in the skin folder.
@@ -354,7 +354,7 @@ Partial Public Class Form1
             End Try
 
             Dim SApp As Object = CreateObject("Shell.Application")
-            Dim fol As Object = SApp.NameSpace(appstart + "\skin")
+            Dim fol As Object = SApp.NameSpace(appstart + "\Skin")
             Dim rar As Object
             ' The skin archive is renamed to .zip so the Windows shell opens it as a zipped
             ' folder. CopyHere option 4 hides the progress dialog. The file is renamed back to
@@ -367,7 +367,7 @@ Partial Public Class Form1
             Rename(appstart + "\av.zip", appstart + "\av.dll")
 
 
-            container = appstart + "\skin"
+            container = appstart + "\Skin"
             'DELETE THE SKIN DIRECTORY
             Try
                 ' Every extracted skin except the chosen one is deleted, so only the selected .skf
