@@ -30,7 +30,7 @@ Partial Public Class Form1
     Dim holdarray As New System.Collections.ArrayList
     Dim contents As New System.Collections.ArrayList
     Dim Musicinfo As New UltraID3
-    Dim temploc As String = System.Windows.Forms.Application.StartupPath & "\temp_posters\"
+    Dim temploc As String = IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "temp_posters") & IO.Path.DirectorySeparatorChar
     Dim tempimageloc As String = String.Empty
     Dim appstart As String = Application.StartupPath
     Dim bulk As Boolean = False

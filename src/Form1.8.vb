@@ -256,7 +256,7 @@ Partial Public Class Form1
                     ' swallowed.
                     FileIO.FileSystem.RenameFile(items(1), sGuid.ToString & ".mp3")
                     FileIO.FileSystem.CopyFile(temploc & FileIO.FileSystem.GetName(items(1)), items(1), True)
-                    FileIO.FileSystem.DeleteFile(Mid(items(1), 1, items(1).LastIndexOf("\") + 1) & sGuid.ToString & ".mp3", FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+                    FileIO.FileSystem.DeleteFile(Mid(items(1), 1, items(1).LastIndexOf(IO.Path.DirectorySeparatorChar) + 1) & sGuid.ToString & ".mp3", FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
 
                 Catch ex As Exception
 

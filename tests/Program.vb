@@ -15,7 +15,12 @@ Public Class Program
     Private Shared latest As Program
 
     Public Sub New(Optional ByVal firstRun As Boolean = False)
-        If firstRun Then Registry.CurrentUser.DeleteSubKeyTree("SOFTWARE\OWL2", False)
+        If firstRun Then
+            Registry.CurrentUser.DeleteSubKeyTree("SOFTWARE\\OWL2", False)
+        ElseIf Registry.CurrentUser.OpenSubKey("SOFTWARE\\OWL2") Is Nothing Then
+            ' The demo count a first start writes, which the save reads.
+            Registry.CurrentUser.CreateSubKey("SOFTWARE\\OWL2").SetValue("DayCount", 0)
+        End If
         Form = New Form1()
         ' One program answers the message boxes at a time: the one made last.
         If latest IsNot Nothing Then latest.answer.Stop()
@@ -58,10 +63,10 @@ Public Class Program
         Next
     End Sub
 
-    ''' <summary>A media file made by ffmpeg from its lavfi sources, e.g. "testsrc=d=2:s=320x240".</summary>
+    ''' <summary>A media file made by ffmpeg from its lavfi sources, e.g. "testsrc=d=2:s=320x240", and options, e.g. "-metadata title=A".</summary>
     Public Shared Function MakeMedia(ByVal path As String, ByVal ParamArray inputs() As String) As String
         Directory.CreateDirectory(IO.Path.GetDirectoryName(path))
-        Dim args As String = "-v quiet -y" & String.Concat(inputs.Select(Function(i) " -f lavfi -i " & i)) & " -shortest """ & path & """"
+        Dim args As String = "-v quiet -y" & String.Concat(inputs.Select(Function(i) If(i.StartsWith("-"), " ", " -f lavfi -i ") & i)) & " -shortest """ & path & """"
         Using p As Process = Process.Start(New ProcessStartInfo("ffmpeg", args) With {.UseShellExecute = False})
             p.WaitForExit()
         End Using

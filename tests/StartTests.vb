@@ -6,7 +6,7 @@ Public Class StartTests
         Dim app As New Program(firstRun:=True)
         app.Form.Show()
 
-        Dim rk As RegistryKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\OWL2")
+        Dim rk As RegistryKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\\OWL2")
         Assert.Equal("ON", rk.GetValue("Trial"))
         Assert.Equal("Default.skf", rk.GetValue("SkinInfo"))
         Assert.Equal(0, rk.GetValue("DayCount"))
