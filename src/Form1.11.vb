@@ -398,7 +398,7 @@ Partial Public Class Form1
             Exit Sub
         End If
 
-        SQLBUILD &= " ORDER BY filename"
+        Dim ordered As String = SQLBUILD & " ORDER BY filename"
 
         Dim connection As System.Data.OleDb.OleDbConnection
         Dim ConnString As String
@@ -411,7 +411,7 @@ Partial Public Class Form1
         connection = New OleDb.OleDbConnection(ConnString)
         connection.Open()
 
-        command = New OleDb.OleDbCommand(SQLBUILD, connection)
+        command = New OleDb.OleDbCommand(ordered, connection)
         reader = command.ExecuteReader
 
         While reader.Read()

@@ -1,6 +1,7 @@
 Imports System.IO
 Imports System.Threading
 Imports Microsoft.Win32
+Imports Microsoft.WindowsAPICodePack.Shell
 
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
@@ -141,7 +142,109 @@ Partial Public Class Form1
 #End Region
 
 #Region "Search tab"
+    ' File Details for the clicked result, read from its record; the sender's Name is the file.
     Private Sub Show_Thumb_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim fileloc As String = CType(sender, PictureBox).Name
+        Dim connection As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & appstart & "\DataBase\VideoAudioMdata.mdb")
+        connection.Open()
+        Dim command As New OleDb.OleDbCommand("Select * from AVCOVERMETADATA where filelocation = ?", connection)
+        command.Parameters.AddWithValue("@filelocation", fileloc)
+        Dim reader As OleDb.OleDbDataReader = command.ExecuteReader
+        If reader.Read() Then
+            If reader("mdata_name") & "" <> "" Then SEtitle.Text = reader("mdata_name") Else SEtitle.Text = reader("filename")
+            SEformat.Text = reader("format") & ""
+            SEsize.Text = FormatFileSize(CLng(Val(reader("gb") & "")))
+            SEartist.Text = reader("director") & ""
+            SErated.Text = reader("rated") & ""
+            SEreleased.Text = reader("yearmade") & ""
+            SEgenre.Text = reader("genre") & ""
+            SEruntime.Text = reader("runtime") & ""
+            SEwh.Text = reader("frameWH") & ""
+            SEaudiobit.Text = reader("audio_bitrate") & ""
+            SEVideodata.Text = reader("video_datarate") & ""
+            SEVideototal.Text = reader("video_totalbitrate") & ""
+            SEdecription.Text = reader("mdata_description") & ""
+            lblhidereview.Text = reader("review") & ""
+            lblhideplay.Text = fileloc
+            Using thumb As ShellFile = ShellFile.FromFilePath(fileloc)
+                FoundMovieImg.Image = thumb.Thumbnail.LargeBitmap
+            End Using
+            MoviePanel.Visible = True
+        End If
+        reader.Close()
+        connection.Close()
+        command.Dispose()
+    End Sub
+
+    Private Sub LnkPlayMovie_LinkClicked(ByVal sender As System.Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles LnkPlayMovie.LinkClicked
+        Try
+            Shell("ffplay.exe " & Chr(34) & lblhideplay.Text & Chr(34), AppWinStyle.MinimizedFocus)
+        Catch
+        End Try
+    End Sub
+
+    Private Sub LnkReviews_LinkClicked(ByVal sender As System.Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles LnkReviews.LinkClicked
+        System.Diagnostics.Process.Start(lblhidereview.Text)
+    End Sub
+
+    ' Runs one statement with one value on the catalogue.
+    Private Sub DBExecute(ByVal sql As String, ByVal value As Object)
+        Dim connection As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & appstart & "\DataBase\VideoAudioMdata.mdb")
+        connection.Open()
+        Dim command As New OleDb.OleDbCommand(sql, connection)
+        If value IsNot Nothing Then command.Parameters.AddWithValue("@value", value)
+        command.ExecuteNonQuery()
+        connection.Close()
+        command.Dispose()
+    End Sub
+
+    ' Remove Selected Files: the records of the ticked results (each box's Name is its record's ID).
+    Private Sub ToolStripMenuItem11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem11.Click
+        For Each result As Control In FoundMediaTN.Controls
+            If result.Controls.Count > 0 AndAlso TypeOf result.Controls(0) Is CheckBox AndAlso CType(result.Controls(0), CheckBox).Checked Then
+                DBExecute("Delete from AVCOVERMETADATA where ID = ?", CLng(result.Controls(0).Name))
+            End If
+        Next
+        populateDB()
+    End Sub
+
+    ' Clean Database: the records whose file is gone.
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
+        Dim gone As New ArrayList
+        Dim connection As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & appstart & "\DataBase\VideoAudioMdata.mdb")
+        connection.Open()
+        Dim command As New OleDb.OleDbCommand("Select ID, filelocation from AVCOVERMETADATA", connection)
+        Dim reader As OleDb.OleDbDataReader = command.ExecuteReader
+        While reader.Read()
+            If Not FileIO.FileSystem.FileExists(reader("filelocation") & "") Then gone.Add(reader("ID"))
+        End While
+        reader.Close()
+        connection.Close()
+        command.Dispose()
+        For Each id As Object In gone
+            DBExecute("Delete from AVCOVERMETADATA where ID = ?", id)
+        Next
+        populateDB()
+    End Sub
+
+    ' Clear Database: every record, after a question.
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
+        If MsgBox("This will remove every file from the database." & vbLf & vbLf & "Are you sure?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Clear Database") = MsgBoxResult.Yes Then
+            DBExecute("Delete from AVCOVERMETADATA", Nothing)
+            populateDB()
+        End If
+    End Sub
+
+    ' Compact/Repair Database: the Jet engine writes a compacted copy, which takes the file's place.
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
+        Dim dbfile As String = appstart & "\DataBase\VideoAudioMdata.mdb"
+        Dim compacted As String = appstart & "\DataBase\VideoAudioMdata_compact.mdb"
+        If File.Exists(compacted) Then File.Delete(compacted)
+        Dim jro As Object = CreateObject("JRO.JetEngine")
+        jro.CompactDatabase("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & dbfile, "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & compacted)
+        File.Delete(dbfile)
+        File.Move(compacted, dbfile)
+        populateDB()
     End Sub
 #End Region
 

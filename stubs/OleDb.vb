@@ -99,3 +99,20 @@ Namespace Global.System.Data.OleDb
         End Sub
     End Class
 End Namespace
+
+' Stand-in for JRO.JetEngine (Jet and Replication Objects), made by CreateObject("JRO.JetEngine"):
+' CompactDatabase writes a compacted copy of the Jet stand-in's file (SQLite's VACUUM INTO).
+Namespace JRO
+    <Runtime.InteropServices.ComVisible(True), Runtime.InteropServices.ProgId("JRO.JetEngine")>
+    Public Class JetEngine
+        Public Sub CompactDatabase(ByVal sourceConnection As String, ByVal destinationConnection As String)
+            Dim source As New System.Data.OleDb.OleDbConnection(sourceConnection)
+            source.Open()
+            Using vacuum As New SqliteCommand("VACUUM INTO ?", source.Inner)
+                vacuum.Parameters.Add(New SqliteParameter(DbType.String) With {.Value = System.Data.OleDb.OleDbConnection.DataSource(destinationConnection)})
+                vacuum.ExecuteNonQuery()
+            End Using
+            source.Close()
+        End Sub
+    End Class
+End Namespace

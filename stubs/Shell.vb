@@ -117,6 +117,7 @@ Namespace Shell32
         ''' <summary>The shell's detail columns that the program asks for, as the shell writes them; "" for a value the file has not got.</summary>
         Public Function GetDetailsOf(ByVal item As Object, ByVal column As Integer) As String
             Dim file As String = CStr(item)
+            If Not IO.File.Exists(file) Then Return ""
             Select Case column
                 Case 0 : Return IO.Path.GetFileName(file)
                 Case 1 : Return SizeText(New FileInfo(file).Length)

@@ -16,7 +16,9 @@ Public Class Program
 
     Public Sub New(Optional ByVal firstRun As Boolean = False)
         If firstRun Then
+            ' As installed: no settings yet, and the empty catalogue the program ships with.
             Registry.CurrentUser.DeleteSubKeyTree("SOFTWARE\\OWL2", False)
+            File.Copy(Path.Combine(Folder, "..", "..", "..", "..", "src", "DataBase", "VideoAudioMdata.mdb"), Path.Combine(Folder, "DataBase", "VideoAudioMdata.mdb"), True)
         ElseIf Registry.CurrentUser.OpenSubKey("SOFTWARE\\OWL2") Is Nothing Then
             ' The demo count a first start writes, which the save reads.
             Registry.CurrentUser.CreateSubKey("SOFTWARE\\OWL2").SetValue("DayCount", 0)
