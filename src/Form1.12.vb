@@ -1,5 +1,9 @@
+Imports System.Collections.Generic
 Imports System.IO
+Imports System.Net
 Imports System.Threading
+Imports System.Web
+Imports System.Web.Script.Serialization
 Imports Microsoft.Win32
 Imports Microsoft.WindowsAPICodePack.Shell
 
@@ -134,10 +138,129 @@ Partial Public Class Form1
 #End Region
 
 #Region "Online look-ups"
+    ' The answer of a web service that speaks JSON, as dictionaries and arrays.
+    Private Function ReadJSON(ByVal url As String) As Object
+        Dim client As New WebClient
+        client.Encoding = System.Text.Encoding.UTF8
+        Return New JavaScriptSerializer().DeserializeObject(client.DownloadString(url))
+    End Function
+
+    ' Looks LookupName up among the movies of the iTunes Search API. For AutoCover's Covers and
+    ' Metadata the best result is marked for the file being covered; otherwise it fills the fields and
+    ' every result's poster is offered in foundmov.
     Public Sub GetAppleJSON()
+        Dim results() As Object
+        Try
+            results = ReadJSON("http://itunes.apple.com/search?term=" & HttpUtility.UrlEncode(LookupName) & "&media=movie&entity=movie&limit=10")("results")
+        Catch
+            Exit Sub
+        End Try
+        If results.Length = 0 Then Exit Sub
+
+        Dim best As Dictionary(Of String, Object) = results(0)
+        Dim name As String = JSONText(best, "trackName")
+        Dim director As String = JSONText(best, "artistName")
+        Dim year As String = Microsoft.VisualBasic.Left(JSONText(best, "releaseDate"), 4)
+        Dim genre As String = JSONText(best, "primaryGenreName")
+        Dim description As String = JSONText(best, "longDescription")
+        Dim comments As String = JSONText(best, "shortDescription")
+        If JSONText(best, "contentAdvisoryRating") <> "" Then comments = "(" & JSONText(best, "contentAdvisoryRating") & ") " & comments
+
+        If covermetadata Then
+            holdmeta.Add("MARK|" + selectname.ToString() + "|" & name & "|" & director & "|" & year & "||||||||" & comments & "|" & genre & "|||||" & description)
+            Exit Sub
+        End If
+
+        If M_Name.InvokeRequired Then
+            M_Name.Invoke(New MethodInvoker(Sub() media_fields(name, director, year, "", "", "", "", "", "", "", comments, genre, "", "", "", "", description)))
+        Else
+            media_fields(name, director, year, "", "", "", "", "", "", "", comments, genre, "", "", "", "", description)
+        End If
+
+        For Each movie As Dictionary(Of String, Object) In results
+            Try
+                Dim poster As String = Replace(JSONText(movie, "artworkUrl100"), "100x100", "600x600")
+                Dim PicCatch As New PictureBox
+                PicCatch.Image = DrawReflection(New Bitmap(New MemoryStream(New WebClient().DownloadData(poster))), Color.Black)
+                PicCatch.Name = poster
+                PicCatch.SizeMode = PictureBoxSizeMode.Zoom
+                PicCatch.Size = New Size(150, 200)
+                thumb_tip.SetToolTip(PicCatch, JSONText(movie, "trackName") & vbLf & vbLf & "-Click to select this Cover Art")
+                AddHandler PicCatch.Click, AddressOf Image_Thumb_Click
+                If foundmov.InvokeRequired Then
+                    Dim d As New UpdatePictureBoxMetaData(AddressOf updateinternetmetadata)
+                    foundmov.Invoke(d, New Object() {PicCatch})
+                Else
+                    foundmov.Controls.Add(PicCatch)
+                End If
+            Catch
+            End Try
+        Next
     End Sub
 
+    Private Shared Function JSONText(ByVal item As Dictionary(Of String, Object), ByVal key As String) As String
+        If item.ContainsKey(key) AndAlso item(key) IsNot Nothing Then Return CStr(item(key))
+        Return ""
+    End Function
+
+    ' Identifies an audio file by its acoustic fingerprint (fpcalc) at AcoustID, then reads the track's
+    ' album, genre, year, description and picture through xmlreadmore. The title and artist go to the
+    ' AutoCover values, the Audio File Identifier or the metadata fields, as the caller set it up.
     Public Sub AcoustID(ByVal MediaFile As String)
+        Try
+            Dim duration As String = String.Empty
+            Dim fingerprint As String = String.Empty
+            Dim p As New Process
+            With p
+                .StartInfo.WindowStyle = ProcessWindowStyle.Hidden
+                .StartInfo.CreateNoWindow = True
+                .StartInfo.UseShellExecute = False
+                .StartInfo.RedirectStandardOutput = True
+                .StartInfo.FileName = "fpcalc.exe"
+                .StartInfo.Arguments = Chr(34) & MediaFile & Chr(34)
+                .Start()
+            End With
+            For Each line As String In Split(p.StandardOutput.ReadToEnd, vbLf)
+                If line.StartsWith("DURATION=") Then duration = Trim(Mid(line, 10))
+                If line.StartsWith("FINGERPRINT=") Then fingerprint = Trim(Mid(line, 13))
+            Next
+            p.WaitForExit()
+
+            Dim recording As Object = ReadJSON("http://api.acoustid.org/v2/lookup?client=<ACOUSTID_API_KEY>&meta=recordings&duration=" & duration & "&fingerprint=" & fingerprint)("results")(0)("recordings")(0)
+            Dim title As String = recording("title")
+            Dim artist As String = recording("artists")(0)("name")
+            If AutoAudio Then
+                AA_Name = title
+                AA_AlbumArtist = artist
+            ElseIf AudioID Then
+                AFI_NAME.Text = title
+                AFI_ALBUMARTIST.Text = artist
+            Else
+                M_Name.Text = title
+                M_Artist.Text = artist
+                M_Album_Artist.Text = artist
+            End If
+            xmlreadmore("http://ws.audioscrobbler.com/2.0/?method=track.getInfo&api_key=<LASTFM_API_KEY>&artist=" & HttpUtility.UrlEncode(artist) & "&track=" & HttpUtility.UrlEncode(title))
+        Catch
+        End Try
+    End Sub
+
+    ' The Search button beside the fields looks up the name in the Name field.
+    Private Sub namelookup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles namelookup.Click
+        foundmov.Controls.Clear()
+        Try
+            ThreadPool.QueueUserWorkItem(AddressOf f, "Archivist")
+            Thread.Sleep(50)
+        Catch
+        End Try
+    End Sub
+
+    Private Sub M_Name_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles M_Name.TextChanged
+        LookupName = M_Name.Text
+    End Sub
+
+    Private Sub reviews_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles reviews.Click
+        System.Diagnostics.Process.Start("http://www.rottentomatoes.com/search/?search=" & LookupName)
     End Sub
 #End Region
 

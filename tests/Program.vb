@@ -32,6 +32,22 @@ Public Class Program
 
     Public Shared ReadOnly Property Folder As String = Application.StartupPath
 
+    ' The web stand-in, on a free local port, reached through http_proxy as the program reaches it.
+    Private Shared ReadOnly web As Process = StartWeb()
+
+    Private Shared Function StartWeb() As Process
+        Dim free As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        free.Start()
+        Dim port As Integer = CType(free.LocalEndpoint, Net.IPEndPoint).Port
+        free.Stop()
+        Dim server As String = Path.Combine(Folder, "..", "..", "..", "..", "stubs", "web", "bin", "Debug", "net48", "WebStandIn.exe")
+        Dim started As Process = Process.Start(New ProcessStartInfo("mono", """" & server & """ " & port) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        started.StandardOutput.ReadLine()
+        Environment.SetEnvironmentVariable("http_proxy", "http://127.0.0.1:" & port)
+        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() started.Kill()
+        Return started
+    End Function
+
     ''' <summary>Calls a member of Form1, public or not, with the given arguments.</summary>
     Public Function [Call](ByVal name As String, ParamArray args() As Object) As Object
         Return GetType(Form1).GetMethod(name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).Invoke(Form, args)
