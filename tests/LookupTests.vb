@@ -82,6 +82,7 @@ Public Class LookupTests
     <Fact>
     Public Sub RegisteringAnyCodeIsRefusedAndTheProgramStaysInDemo()
         Dim app As New Program()
+        Registry.CurrentUser.OpenSubKey("SOFTWARE\\OWL2", True).SetValue("DayCount", 0)
         Dim main As Form1 = avcoverartist.My.MyProject.Forms.Form1
         Dim dialog As New register()
         dialog.txtcode.Text = "1234-ABCD"
