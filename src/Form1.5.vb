@@ -105,6 +105,7 @@ Partial Public Class Form1
                         Dim slabel As New Font("Sans Serif", 16, FontStyle.Italic)
                         Labell.Font = slabel
                         Labell.ForeColor = Color.Black
+                        Labell.AutoSize = True
 
                         letspl = a1
                         letspl = System.IO.Path.GetFileName(letspl)

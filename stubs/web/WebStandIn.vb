@@ -129,7 +129,7 @@ Module WebStandIn
     ' A JPEG showing the name in the address, in the size the address names (WxH), else a poster's.
     Private Function Poster(ByVal path As String) As Byte()
         Dim name As String = IO.Path.GetFileNameWithoutExtension(path)
-        If name = "100x100bb" OrElse name.StartsWith("300") Then name = path.Split("/"c).Reverse().Skip(1).First()
+        If Regex.IsMatch(name, "^\d+x\d+") Then name = path.Split("/"c).Reverse().Skip(1).First()
         Dim size As Match = Regex.Match(path, "/(\d+)x(\d+)")
         Dim width As Integer = If(size.Success, CInt(size.Groups(1).Value), 300)
         Dim height As Integer = If(size.Success, CInt(size.Groups(2).Value), 450)
