@@ -1,12 +1,5 @@
 ''' <summary>Audio identification through fpcalc and the web stand-in, and the update check's FTP site.</summary>
 Public Class AudioTests
-    Private Shared Sub WaitFor(ByVal app As Program, ByVal done As Func(Of Boolean))
-        For tries As Integer = 1 To 150
-            app.Wait(100)
-            If done() Then Exit For
-        Next
-    End Sub
-
     Private Shared Function Tunes(ByVal name As String) As String
         Dim folder As String = Path.Combine(Path.GetTempPath(), "audiotests", name)
         If Directory.Exists(folder) Then Directory.Delete(folder, True)
@@ -21,7 +14,7 @@ Public Class AudioTests
         app.SetField("dirthm", Tunes("afi"))
         app.SetField("fillarray", "LOAD")
         app.Form.dodrop()
-        WaitFor(app, Function() app.Form.DropMediaLV.Items.Count = 2)
+        app.WaitFor(Function() app.Form.DropMediaLV.Items.Count = 2)
         Dim song As ListViewItem = app.Form.DropMediaLV.Items.Cast(Of ListViewItem)().Single(Function(r) r.Text = "first song")
         Assert.NotEqual(IntPtr.Zero, app.Form.DropMediaLV.Handle)
 
@@ -61,9 +54,9 @@ Public Class AudioTests
         Dim app As New Program()
         Dim folder As String = Tunes("auto")
         app.Form.thumb_load(folder, "M", 1)
-        WaitFor(app, Function() app.Form.FL.Controls.OfType(Of PictureBox)().Count() = 2)
+        app.WaitFor(Function() app.Form.FL.Controls.OfType(Of PictureBox)().Count() = 2)
         app.Call("CoverOnlyToolStripMenuItem_Click", Nothing, EventArgs.Empty)
-        WaitFor(app, Function() Not app.Form.BackgroundWorker3.IsBusy)
+        app.WaitFor(Function() Not app.Form.BackgroundWorker3.IsBusy)
         app.Wait(500)
         Dim art As List(Of String) = CType(app.Field("holdart"), System.Collections.ArrayList).Cast(Of String)().ToList()
         Assert.Contains("http://userserve-ak.last.fm/serve/300x300/Band%205s%20-%20Song%20", art.First(Function(a) a.EndsWith("second.m4a")))
@@ -71,7 +64,7 @@ Public Class AudioTests
         Assert.Contains(meta, Function(m) m.StartsWith("MARK|" & Path.Combine(folder, "second.m4a") & "|Song ") AndAlso m.Contains("|Band 5s|"))
 
         app.Call("ToolStripMenuItem2_Click_1", Nothing, EventArgs.Empty)
-        WaitFor(app, Function() Not CBool(app.Field("stopworking")))
+        app.WaitFor(Function() Not CBool(app.Field("stopworking")))
         Using tagged As TagLib.File = TagLib.File.Create(Path.Combine(folder, "first song.mp3"))
             Assert.StartsWith("Song ", tagged.Tag.Title)
             Assert.Equal("Band 4s Collection", tagged.Tag.Album)

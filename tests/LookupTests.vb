@@ -2,13 +2,6 @@ Imports Microsoft.Win32
 
 ''' <summary>Online look-ups through the web stand-in: movie metadata, AutoCover, the licence check.</summary>
 Public Class LookupTests
-    Private Shared Sub WaitFor(ByVal app As Program, ByVal done As Func(Of Boolean))
-        For tries As Integer = 1 To 150
-            app.Wait(100)
-            If done() Then Exit For
-        Next
-    End Sub
-
     Private Shared Function Videos(ByVal name As String) As String
         Dim folder As String = Path.Combine(Path.GetTempPath(), "lookuptests", name)
         If Directory.Exists(folder) Then Directory.Delete(folder, True)
@@ -22,7 +15,7 @@ Public Class LookupTests
         Dim app As New Program()
         Dim clip As String = Path.Combine(Videos("click"), "Alpha Movie.mp4")
         app.Call("Thumb_Click", New PictureBox With {.Name = clip}, EventArgs.Empty)
-        WaitFor(app, Function() app.Form.foundmov.Controls.Count = 3)
+        app.WaitFor(Function() app.Form.foundmov.Controls.Count = 3)
         Assert.Equal("Alpha Movie", app.Form.M_Name.Text)
         Assert.Equal("Director of Alpha Movie", app.Form.M_Artist.Text)
         Assert.Matches("^(19|20)\d\d$", app.Form.M_Year.Text)
@@ -30,22 +23,22 @@ Public Class LookupTests
         Assert.Equal("http://is1.mzstatic.com/image/thumb/Alpha%20Movie/600x600bb.jpg", app.Form.foundmov.Controls(0).Name)
 
         app.Call("Image_Thumb_Click", app.Form.foundmov.Controls(0), EventArgs.Empty)
-        WaitFor(app, Function() app.Form.thumb_pic.Image.Width = 600)
+        app.WaitFor(Function() app.Form.thumb_pic.Image.Width = 600)
         Assert.Equal(New System.Drawing.Size(600, 600), app.Form.thumb_pic.Image.Size)
 
         app.Form.M_Name.Text = "Gamma Ray"
         app.Call("namelookup_Click", Nothing, EventArgs.Empty)
-        WaitFor(app, Function() app.Form.M_Artist.Text = "Director of Gamma Ray")
+        app.WaitFor(Function() app.Form.M_Artist.Text = "Director of Gamma Ray")
         Assert.Equal("Director of Gamma Ray", app.Form.M_Artist.Text)
-        WaitFor(app, Function() app.Form.foundmov.Controls.Count = 3)
+        app.WaitFor(Function() app.Form.foundmov.Controls.Count = 3)
         Assert.Equal(3, app.Form.foundmov.Controls.Count)
     End Sub
 
     Private Shared Function AutoCover(ByVal app As Program, ByVal folder As String, ByVal menu As String) As System.Collections.ArrayList
         app.Form.thumb_load(folder, "M", 1)
-        WaitFor(app, Function() app.Form.FL.Controls.OfType(Of PictureBox)().Count() = 2)
+        app.WaitFor(Function() app.Form.FL.Controls.OfType(Of PictureBox)().Count() = 2)
         app.Call(menu, Nothing, EventArgs.Empty)
-        WaitFor(app, Function() Not app.Form.BackgroundWorker3.IsBusy)
+        app.WaitFor(Function() Not app.Form.BackgroundWorker3.IsBusy)
         app.Wait(500)
         Return CType(app.Field("holdart"), System.Collections.ArrayList)
     End Function
@@ -70,7 +63,7 @@ Public Class LookupTests
         Assert.Contains(meta, Function(m) m.StartsWith("MARK|" & Path.Combine(folder, "Beta.m4v") & "|Beta|Director of Beta|"))
 
         app.Call("ToolStripMenuItem2_Click_1", Nothing, EventArgs.Empty)
-        WaitFor(app, Function() Not CBool(app.Field("stopworking")))
+        app.WaitFor(Function() Not CBool(app.Field("stopworking")))
         Using p As Process = Process.Start(New ProcessStartInfo("AtomicParsley", """" & Path.Combine(folder, "Beta.m4v") & """ -t") With {.UseShellExecute = False, .RedirectStandardOutput = True})
             Dim tags As String = p.StandardOutput.ReadToEnd()
             Assert.Contains("""©nam"" contains: Beta", tags)

@@ -61,6 +61,14 @@ Public Class Program
         GetType(Form1).GetField(name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).SetValue(Form, value)
     End Sub
 
+    ''' <summary>Lets the form's events and timers run until done is true, for 30 seconds at most.</summary>
+    Public Sub WaitFor(ByVal done As Func(Of Boolean))
+        For tries As Integer = 1 To 300
+            Wait(100)
+            If done() Then Exit For
+        Next
+    End Sub
+
     ''' <summary>Lets the form's pending events and timers run for the given time.</summary>
     Public Sub Wait(ByVal milliseconds As Integer)
         Dim until As Date = Now.AddMilliseconds(milliseconds)

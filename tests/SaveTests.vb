@@ -35,10 +35,7 @@ Public Class SaveTests
 
     Private Shared Sub SaveAndWait(ByVal app As Program)
         app.Call("ToolStripMenuItem2_Click_1", Nothing, EventArgs.Empty)
-        For tries As Integer = 1 To 300
-            app.Wait(100)
-            If Not CBool(app.Field("stopworking")) Then Exit For
-        Next
+        app.WaitFor(Function() Not CBool(app.Field("stopworking")))
     End Sub
 
     <Fact>
@@ -84,10 +81,7 @@ Public Class SaveTests
     Private Shared Function BulkLoad(ByVal app As Program, ByVal dir As String) As List(Of Control)
         app.SetField("selectedpath", dir)
         app.Call("BulkToolStripMenuItem_Click", Nothing, EventArgs.Empty)
-        For tries As Integer = 1 To 100
-            app.Wait(100)
-            If app.Form.FL.Controls.OfType(Of PictureBox)().Count() = Directory.GetFiles(dir).Length Then Exit For
-        Next
+        app.WaitFor(Function() app.Form.FL.Controls.OfType(Of PictureBox)().Count() = Directory.GetFiles(dir).Length)
         Return app.Form.FL.Controls.OfType(Of PictureBox)().Cast(Of Control)().ToList()
     End Function
 
@@ -129,10 +123,7 @@ Public Class SaveTests
         app.Form.M_Name.Text = "Saved"
         app.Call("ToolStripMenuItem2_Click_1", Nothing, EventArgs.Empty)
         app.Call("btncancel_Click", Nothing, EventArgs.Empty)
-        For tries As Integer = 1 To 100
-            app.Wait(100)
-            If Not CBool(app.Field("stopworking")) Then Exit For
-        Next
+        app.WaitFor(Function() Not CBool(app.Field("stopworking")))
         Assert.False(CBool(app.Field("stopworking")))
         Assert.DoesNotContain("Saved", AtomTags(Path.Combine(dir, "d.m4a")))
     End Sub

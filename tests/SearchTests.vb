@@ -25,10 +25,7 @@ Public Class SearchTests
     End Function
 
     Private Shared Function Results(ByVal app As Program, ByVal count As Integer) As List(Of Control)
-        For tries As Integer = 1 To 100
-            app.Wait(100)
-            If app.Form.FoundMediaTN.Controls.Count = count Then Exit For
-        Next
+        app.WaitFor(Function() app.Form.FoundMediaTN.Controls.Count = count)
         app.Wait(200)
         Return app.Form.FoundMediaTN.Controls.Cast(Of Control)().ToList()
     End Function
@@ -108,19 +105,13 @@ Public Class SearchTests
 
         app.Call("NewSetToolStripMenuItem_Click", Nothing, EventArgs.Empty)
         app.Call("AppendSetToolStripMenuItem_Click", Nothing, EventArgs.Empty)
-        For tries As Integer = 1 To 100
-            app.Wait(100)
-            If app.Form.FL.Controls.OfType(Of PictureBox)().Count() = 4 Then Exit For
-        Next
+        app.WaitFor(Function() app.Form.FL.Controls.OfType(Of PictureBox)().Count() = 4)
         Assert.Equal(4, app.Form.FL.Controls.OfType(Of PictureBox)().Count())
         Assert.DoesNotContain(app.Form.FL.Controls.Cast(Of Control)(), Function(t) t.Name.EndsWith("song.mp3"))
 
         app.Call("NewSetToolStripMenuItem1_Click", Nothing, EventArgs.Empty)
         app.Call("AppendSetToolStripMenuItem1_Click", Nothing, EventArgs.Empty)
-        For tries As Integer = 1 To 100
-            app.Wait(100)
-            If app.Form.DropMediaLV.Items.Count = 4 Then Exit For
-        Next
+        app.WaitFor(Function() app.Form.DropMediaLV.Items.Count = 4)
         Assert.Equal({"Comedy Two", "Comedy Two", "Drama One", "Drama One"}, app.Form.DropMediaLV.Items.Cast(Of ListViewItem)().Select(Function(r) r.Text).OrderBy(Function(t) t))
     End Sub
 

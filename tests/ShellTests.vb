@@ -21,13 +21,8 @@ Public Class ShellTests
     Public Sub LoadMediaShowsThumbnailsUnderLetterHeadings()
         Dim app As New Program()
         app.Form.thumb_load(media, "M", 1)
-        app.Wait(100)
-        Dim shown As List(Of Control) = Nothing
-        For tries As Integer = 1 To 100
-            shown = Thumbnails(app)
-            If shown.OfType(Of PictureBox)().Count() = 3 Then Exit For
-            app.Wait(100)
-        Next
+        app.WaitFor(Function() Thumbnails(app).OfType(Of PictureBox)().Count() = 3)
+        Dim shown As List(Of Control) = Thumbnails(app)
         Assert.Equal({"- A -", "- S -", "- B -"}, shown.OfType(Of Label)().Select(Function(l) l.Text))
         Dim alpha As PictureBox = shown.OfType(Of PictureBox)().First()
         Assert.Equal(Path.Combine(media, "Alpha Movie.mp4"), alpha.Name)
@@ -71,11 +66,8 @@ Public Class ShellTests
         Assert.Equal("", app.Form.GetMediaInfo(Path.Combine(media, "none.mp4"), 0))
     End Sub
 
-    Private Shared Function Rows(ByVal app As Program) As List(Of ListViewItem)
-        For tries As Integer = 1 To 100
-            app.Wait(100)
-            If app.Form.DropMediaLV.Items.Count >= 4 Then Exit For
-        Next
+    Private Shared Function Rows(ByVal app As Program, ByVal count As Integer) As List(Of ListViewItem)
+        app.WaitFor(Function() app.Form.DropMediaLV.Items.Count = count)
         Return app.Form.DropMediaLV.Items.Cast(Of ListViewItem)().ToList()
     End Function
 
@@ -85,7 +77,7 @@ Public Class ShellTests
         app.SetField("dirthm", media)
         app.SetField("fillarray", "LOAD")
         app.Form.dodrop()
-        Dim filled As List(Of ListViewItem) = Rows(app)
+        Dim filled As List(Of ListViewItem) = Rows(app, 4)
         Dim alpha As ListViewItem = filled.Single(Function(r) r.Text = "Alpha Movie")
         Assert.Equal({"Alpha Movie", media, "00:00:02", ".mp4"}, alpha.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Take(4).Select(Function(s) s.Text))
         Assert.Equal("320 x 240", alpha.SubItems(10).Text)
@@ -108,7 +100,7 @@ Public Class ShellTests
         app.SetField("fillarray", "LOAD")
         app.Form.dodrop()
         app.Form.dodrop()
-        Rows(app)
+        Rows(app, 2)
         app.Form.mdestfolder.Text = destination
         app.Form.MediaFormat.Items.AddRange({"", "mp4             MP4 (MPEG-4 Part 14)"})
         app.Form.MediaFormat.SelectedIndex = 1
@@ -117,10 +109,7 @@ Public Class ShellTests
         app.Form.VideoStartT.Text = "00:00:00"
         app.Form.VideoEndT.Text = "00:00:01"
         app.Call("Convert_Video_Click", Nothing, EventArgs.Empty)
-        For tries As Integer = 1 To 100
-            app.Wait(100)
-            If app.Form.FinalConvert.Controls.Count = 2 Then Exit For
-        Next
+        app.WaitFor(Function() app.Form.FinalConvert.Controls.Count = 2)
         Dim made As String = Path.Combine(destination, "beta.mp4")
         Assert.Equal("80", app.Form.GetMediaInfo(made, 285))
         Assert.Equal("00:00:01", app.Form.GetMediaInfo(made, 27))
