@@ -43,8 +43,9 @@ Partial Public Class Form1
         FindInsert()
     End Sub
 
-    ' The found images in holdarray are shown again in artwork.
+    ' The found images in holdarray are shown again in artwork, counted afresh against the demo limit.
     Private Sub ThreadProc(ByVal state As Object)
+        artcount = 0
         BackgroundWorker4_DoWork(Me, Nothing)
     End Sub
 
