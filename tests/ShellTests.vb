@@ -32,6 +32,18 @@ Public Class ShellTests
     End Sub
 
     <Fact>
+    Public Sub DroppedFilesAreShownOnTheCoverAndConvertLists()
+        Dim app As New Program()
+        Dim dropped() As String = {Path.Combine(media, "song.mp3"), Path.Combine(media, "notes.txt")}
+        Dim drop As New DragEventArgs(New DataObject(DataFormats.FileDrop, dropped), 0, 0, 0, DragDropEffects.Move, DragDropEffects.Move)
+        app.Call("FL_dragdrop", app.Form.FL, drop)
+        app.Call("DropListView_dragdrop", app.Form.DropMediaLV, drop)
+        app.WaitFor(Function() Thumbnails(app).OfType(Of PictureBox)().Count() = 1 AndAlso app.Form.DropMediaLV.Items.Count = 2)
+        Assert.Equal({"- S -", dropped(0)}, Thumbnails(app).Select(Function(t) If(TypeOf t Is Label, t.Text, t.Name)))
+        Assert.Equal({"notes", "song"}, app.Form.DropMediaLV.Items.Cast(Of ListViewItem)().Select(Function(r) r.Text))
+    End Sub
+
+    <Fact>
     Public Sub StopMediaLoadEndsTheLoadAfterTheCurrentThumbnail()
         Dim app As New Program()
         app.SetField("dirthm", media)
