@@ -177,7 +177,6 @@ Partial Public Class Form1
         thumb_tip.IsBalloon = True
         thumb_pic.ContextMenuStrip = editmedia
         AddHandler thumb_pic.DragEnter, AddressOf Picture_dragenter
-        AddHandler thumb_pic.DragDrop, AddressOf Picture_dragdrop
         If FileIO.FileSystem.DirectoryExists(temploc) = False Then
             FileIO.FileSystem.CreateDirectory(temploc)
         Else

@@ -22,10 +22,15 @@ Public Class SaveTests
         Return file
     End Function
 
+    ' The user drops a file on the big picture: its own DragDrop event, with every handler joined to it.
+    Private Shared Sub Drop(ByVal app As Program, ByVal file As String)
+        Dim drop As New DragEventArgs(New DataObject(DataFormats.FileDrop, New String() {file}), 0, 0, 0, DragDropEffects.Move, DragDropEffects.Move)
+        GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(app.Form.thumb_pic, {drop})
+    End Sub
+
     ' The user drops an image on the big picture and ticks its box.
     Private Shared Sub DropCover(ByVal app As Program, ByVal image As String)
-        Dim drop As New DragEventArgs(New DataObject(DataFormats.FileDrop, New String() {image}), 0, 0, 0, DragDropEffects.Move, DragDropEffects.Move)
-        app.Call("Picture_dragdrop", app.Form.thumb_pic, drop)
+        Drop(app, image)
         If app.Form.thumb_pic.Controls.Count > 0 Then
             Dim keep As CheckBox = CType(app.Form.thumb_pic.Controls(0), CheckBox)
             keep.Checked = True
@@ -36,6 +41,26 @@ Public Class SaveTests
     Private Shared Sub SaveAndWait(ByVal app As Program)
         app.Call("ToolStripMenuItem2_Click_1", Nothing, EventArgs.Empty)
         app.WaitFor(Function() Not CBool(app.Field("stopworking")))
+    End Sub
+
+    <Fact>
+    Public Sub DroppingOnTheBigPictureShowsAnImageAndWarnsOnceOfAnyOtherFile()
+        Dim app As New Program()
+        Registry.CurrentUser.OpenSubKey("SOFTWARE\\OWL2", True).SetValue("DayCount", 0)
+        app.Form.Show()
+        Dim dir As String = Folder("drop")
+        For Each image As String In {Cover(dir), Program.MakeMedia(Path.Combine(dir, "cover.png"), "color=c=blue:s=32x32:d=0.04")}
+            Drop(app, image)
+            Assert.Equal(image, app.Form.thumb_pic.ImageLocation)
+            Assert.IsType(Of CheckBox)(Assert.Single(app.Form.thumb_pic.Controls.Cast(Of Control)()))
+        Next
+        Assert.DoesNotContain(app.Messages, Function(m) m.StartsWith("Bad Image Type"))
+
+        Dim notes As String = Path.Combine(dir, "notes.txt")
+        IO.File.WriteAllText(notes, "notes")
+        Drop(app, notes)
+        Assert.Single(app.Messages, Function(m) m.StartsWith("Bad Image Type: Only .jpg or .png files allowed."))
+        app.Form.Hide()
     End Sub
 
     <Fact>
