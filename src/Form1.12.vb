@@ -177,6 +177,8 @@ Partial Public Class Form1
         Else
             media_fields(name, director, year, "", "", "", "", "", "", "", comments, genre, "", "", "", "", description)
         End If
+        ' A found title has reviews to look up.
+        If reviews.InvokeRequired Then reviews.Invoke(New MethodInvoker(Sub() reviews.Enabled = True)) Else reviews.Enabled = True
 
         For Each movie As Dictionary(Of String, Object) In results
             Try
