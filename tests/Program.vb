@@ -44,7 +44,7 @@ Public Class Program
         Dim started As Process = Process.Start(New ProcessStartInfo("mono", """" & server & """ " & port) With {.UseShellExecute = False, .RedirectStandardOutput = True})
         started.StandardOutput.ReadLine()
         Environment.SetEnvironmentVariable("http_proxy", "http://127.0.0.1:" & port)
-        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() started.Kill()
+        AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() started.Kill()
         Return started
     End Function
 
