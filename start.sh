@@ -9,6 +9,7 @@ mono "$here/stubs/web/bin/Debug/net48/WebStandIn.exe" "$port" >/dev/null &
 web=$!
 trap 'kill $web' EXIT
 export PATH="$here/stubs:$PATH" MONO_IOMAP=all http_proxy="http://127.0.0.1:$port"
-mono "$here/src/bin/Debug/net48/avcoverartist.exe" "$@"
+program="$here/src/bin/Debug/net48/avcoverartist.exe"
+mono "$program" "$@"
 # A skin change restarts the program as a new process: the web stand-in stays while any of them runs.
-while pgrep -f "$here/src/bin/Debug/net48/avcoverartist.exe" >/dev/null; do sleep 1; done
+while pgrep -f "$program" >/dev/null; do sleep 1; done

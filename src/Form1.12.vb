@@ -172,13 +172,12 @@ Partial Public Class Form1
             Exit Sub
         End If
 
-        If M_Name.InvokeRequired Then
-            M_Name.Invoke(New MethodInvoker(Sub() media_fields(name, director, year, "", "", "", "", "", "", "", comments, genre, "", "", "", "", description)))
-        Else
-            media_fields(name, director, year, "", "", "", "", "", "", "", comments, genre, "", "", "", "", description)
-        End If
-        ' A found title has reviews to look up.
-        If reviews.InvokeRequired Then reviews.Invoke(New MethodInvoker(Sub() reviews.Enabled = True)) Else reviews.Enabled = True
+        ' The fields take the found title, which then has reviews to look up.
+        Dim fill As MethodInvoker = Sub()
+                                        media_fields(name, director, year, "", "", "", "", "", "", "", comments, genre, "", "", "", "", description)
+                                        reviews.Enabled = True
+                                    End Sub
+        If M_Name.InvokeRequired Then M_Name.Invoke(fill) Else fill()
 
         For Each movie As Dictionary(Of String, Object) In results
             Try
