@@ -36,7 +36,10 @@ Public Class LookupTests
         Assert.Equal(3, app.Form.foundmov.Controls.Count)
     End Sub
 
-    Private Shared Function AutoCover(ByVal app As Program, ByVal folder As String, ByVal menu As String) As System.Collections.ArrayList
+    ' As a user runs it: the form loaded (its Load makes the poster folder that Save downloads into), then the media.
+    Friend Shared Function AutoCover(ByVal app As Program, ByVal folder As String, ByVal menu As String) As System.Collections.ArrayList
+        Registry.CurrentUser.OpenSubKey("SOFTWARE\\OWL2", True).SetValue("DayCount", 0)
+        app.Form.Show()
         app.Form.thumb_load(folder, "M", 1)
         app.WaitFor(Function() app.Form.FL.Controls.OfType(Of PictureBox)().Count() = 2)
         app.Call(menu, Nothing, EventArgs.Empty)

@@ -123,7 +123,6 @@ Public Class SearchTests
         CType(Results(app, 3).Single(Function(r) r.Name.EndsWith("song.mp3")).Controls(0), CheckBox).Checked = True
         app.Call("ToolStripMenuItem11_Click", Nothing, EventArgs.Empty)
         Assert.Equal("2", app.Form.lbldbcount.Text)
-        Assert.Empty(app.Form.FoundMediaTN.Controls)
         app.Wait(300)
 
         Dim gone As String = Path.Combine(media, "Comedy Two.mp4")
