@@ -47,6 +47,10 @@ Partial Public Class Form1
             Next
         Next
         g.DrawImage(ReflectionImage, 0, img.Height)
+        g.Dispose()
+        b.Dispose()
+        ReflectionMapImage.Dispose()
+        ReflectionImage.Dispose()
         Return resized
     End Function
 
@@ -116,10 +120,10 @@ Partial Public Class Form1
         Dim sizestring As String
         sizestring = ""
         ' The unit comes from the number of characters in the number's text, keeping its leading
-        ' digits. 23456789 (8 characters) gives "23 MB" and 123456 gives "1 KB". Any other length
+        ' digits. 23456789 (8 characters) gives "23 MB" and 123456 gives "123 KB". Any other length
         ' returns "", including values whose text is lengthened by a decimal part.
         Select Case sizeint.Length
-            Case (6) : sizestring = Microsoft.VisualBasic.Left(CType(size, String), 1) + " KB"
+            Case (6) : sizestring = Microsoft.VisualBasic.Left(CType(size, String), 3) + " KB"
             Case (7) : sizestring = Microsoft.VisualBasic.Left(CType(size, String), 1) + " MB"
             Case (8) : sizestring = Microsoft.VisualBasic.Left(CType(size, String), 2) + " MB"
             Case (9) : sizestring = Microsoft.VisualBasic.Left(CType(size, String), 3) + " MB"
@@ -170,10 +174,10 @@ Partial Public Class Form1
         End If
     End Sub
     ''' <summary>
-    ''' Wired to both DoWork and RunWorkerCompleted, so the loop runs a second time when the worker
-    ''' finishes, and that pass runs on the UI thread.
+    ''' Runs on the worker's thread, once per AutoCover; the borders of matched thumbnails are
+    ''' drawn on the UI thread.
     ''' </summary>
-    Private Sub BackgroundWorker3_DoWork(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BackgroundWorker3.DoWork, BackgroundWorker3.RunWorkerCompleted
+    Private Sub BackgroundWorker3_DoWork(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BackgroundWorker3.DoWork
         For i = 0 To FL.Controls.Count - 1
             ' The flag is cleared by whichever loop sees it first, so one pause stops one loop.
             If pause = True Then
@@ -182,7 +186,7 @@ Partial Public Class Form1
             End If
             If InStr(FL.Controls.Item(i).Text, "-") = 0 Then
                 selectname = FL.Controls.Item(i).Name
-                If selectname.Contains(".mp3") = True Or selectname.Contains(".m4a") = True Then
+                If LCase(Path.GetExtension(selectname)) = ".mp3" Or LCase(Path.GetExtension(selectname)) = ".m4a" Then
                     AutoAudio = True
                     AcoustID(selectname)
                     ' Any one of the three AcoustID results counts as a match. They are cleared
@@ -196,7 +200,11 @@ Partial Public Class Form1
                         ' A border drawn through CreateGraphics is not kept by the control and is
                         ' lost when the picture box repaints. addborder records which index
                         ' matched.
-                        ControlPaint.DrawBorder(CType(FL.Controls.Item(i), PictureBox).CreateGraphics, rectangle, Color.Red, ButtonBorderStyle.Solid)
+                        FL.Invoke(New MethodInvoker(Sub()
+                                                        Using border As Graphics = CType(FL.Controls.Item(i), PictureBox).CreateGraphics
+                                                            ControlPaint.DrawBorder(border, rectangle, Color.Red, ButtonBorderStyle.Solid)
+                                                        End Using
+                                                    End Sub))
                         addborder.Add(i)
                     End If
                     AutoAudio = False
@@ -212,7 +220,7 @@ Partial Public Class Form1
 
 
                     ''''IMDB COVERS
-                    Dim movielink As String = "http://www.imdb.com/find?ref_=nv_sr_fn&q=" + Replace(Me.Name, " ", "+") + "&s=all"
+                    Dim movielink As String = "http://www.imdb.com/find?ref_=nv_sr_fn&q=" + System.Web.HttpUtility.UrlEncode(Me.Name) + "&s=all"
 
                     Dim httpimdb As System.Net.WebRequest
                     Dim imdbresp As System.Net.WebResponse
@@ -316,7 +324,11 @@ Partial Public Class Form1
                             Dim rectangle As System.Drawing.Rectangle
                             rectangle = CType(FL.Controls.Item(i), PictureBox).ClientRectangle
                             rectangle.Inflate(0, 0)
-                            ControlPaint.DrawBorder(CType(FL.Controls.Item(i), PictureBox).CreateGraphics, rectangle, Color.Red, ButtonBorderStyle.Solid)
+                            FL.Invoke(New MethodInvoker(Sub()
+                                                            Using border As Graphics = CType(FL.Controls.Item(i), PictureBox).CreateGraphics
+                                                                ControlPaint.DrawBorder(border, rectangle, Color.Red, ButtonBorderStyle.Solid)
+                                                            End Using
+                                                        End Sub))
                             addborder.Add(i)
                         End If
                     Catch
@@ -357,15 +369,15 @@ Partial Public Class Form1
         Else
             Dim folderName As String
             ' Only the selected folder and its direct subfolders are read. DB_filecont is not
-            ' cleared, so running again adds the same paths again. An error listing one subfolder
-            ' silently ends the subfolder loop.
+            ' cleared, so running again adds the same paths again. A subfolder that can't be
+            ' listed is skipped.
             DB_filecont.AddRange(System.IO.Directory.GetFiles(folder.SelectedPath))
-            Try
-                For Each folderName In System.IO.Directory.GetDirectories(folder.SelectedPath)
+            For Each folderName In System.IO.Directory.GetDirectories(folder.SelectedPath)
+                Try
                     DB_filecont.AddRange(System.IO.Directory.GetFiles(folderName))
-                Next
-            Catch
-            End Try
+                Catch
+                End Try
+            Next
             If nag = True Then
                 MsgBox("This is a limited use of the product." & vbLf _
                        & vbLf & "SEARCH will only process 25 entries." & _
@@ -397,11 +409,6 @@ Partial Public Class Form1
 
         cn.Open()
         For Each FindLocation In DB_filecont
-            ' Quotes and ampersands are doubled before the path is used anywhere, so the media
-            ' lookups, the duplicate check and the stored filelocation all see the doubled form. A
-            ' path with neither character is unchanged.
-            FindLocation = Replace(FindLocation, "'", "''")
-            FindLocation = Replace(FindLocation, "&", "&&")
             If pause = True Then
                 ' The connection is closed again after the loop; Close on an already closed
                 ' connection has no effect.
@@ -436,9 +443,8 @@ Partial Public Class Form1
                     End If
                     Dim wh As String = GetMediaInfo(FindLocation, 285) & " x " & GetMediaInfo(FindLocation, 283)
                     Dim sSearchscript As String
-                    ' A name from field 0 without "." makes LastIndexOf return -1, and Substring
-                    ' then throws. This is outside any Try, so the exception leaves FindInsert.
-                    sSearchscript = GetMediaInfo(FindLocation, 0).ToString.Substring(0, GetMediaInfo(FindLocation, 0).ToString.LastIndexOf("."))
+                    ' The name from field 0 without its extension; a name without "." is kept whole.
+                    sSearchscript = IO.Path.GetFileNameWithoutExtension(GetMediaInfo(FindLocation, 0).ToString)
                     Dim mycmdstring As String = "INSERT INTO AVCOVERMETADATA (filename, gb, format, video_audio, director, yearmade, genre, rated, mdata_name, mdata_description, runtime, audio_bitrate, filelocation, video_datarate, frameWH, framespersec, video_totalbitrate, review) VALUES (?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?)"
                     cmd1 = New OleDbCommand(mycmdstring, cn)
                     cmd1.Parameters.AddWithValue("@filename", FileIO.FileSystem.GetName(FindLocation))

@@ -13,6 +13,7 @@ Partial Public Class Form1
 
 
     Public Sub populateDB()
+        holdgb.Clear()
         CBFilename.Items.Clear()
         CBGenre.Items.Clear()
         CBRated.Items.Clear()
@@ -121,7 +122,7 @@ Partial Public Class Form1
                 ' Sizes are kept zero-padded to ten digits, e.g. 5 becomes "0000000005", so
                 ' equal-length strings compare in numeric order. A row whose gb does not convert
                 ' is skipped by the empty Catch.
-                holdgb.Add(CInt(reader4(0)).ToString("D10"))
+                holdgb.Add(CLng(reader4(0)).ToString("D10"))
                 CBGB.Items.Add(FormatFileSize(CLng(CLng(reader4(0)).ToString("D10"))))
             Catch
             End Try
@@ -357,29 +358,31 @@ Partial Public Class Form1
 
         For Each SearchItem As String In SearchList
 
-            MetaSearch += " mdata_description LIKE '%" & Trim(SearchItem).Replace("'", "''") & "%' or filename LIKE '%" & Trim(SearchItem).Replace("'", "''") & "%' or  "
+            ' An empty word would become LIKE '%%' and match every row, so it is left out.
+            If Trim(SearchItem) <> "" Then MetaSearch += " mdata_description LIKE '%" & Trim(SearchItem).Replace("'", "''") & "%' or filename LIKE '%" & Trim(SearchItem).Replace("'", "''") & "%' or  "
 
         Next
 
-        ' This is skipped when the box is empty, because a single empty word would become LIKE
-        ' '%%' and match every row.
-        If SearchDBD.Text = "" Then
+        ' With no words this is skipped. The words' alternatives are bracketed, so they narrow the
+        ' filters above instead of adding rows of their own.
+        If MetaSearch = "" Then
             'pass
         Else
-            SQLBUILD += MetaSearch
+            SQLBUILD += " (" & MetaSearch.Substring(0, Len(MetaSearch) - 5) & ") and "
         End If
 
-        ' Every clause ends in a five-character joiner, " and " or " or  ", so cutting the last
-        ' five characters removes the dangling one. With no filter and no search words the text
+        ' Every clause ends in the five-character joiner " and ", so cutting the last five
+        ' characters removes the dangling one. With no filter and no search words the text
         ' shrinks to "Select * from AVCOVERMETADATA w", which DBListFound treats as nothing
         ' chosen.
         SQLBUILD = SQLBUILD.Substring(0, Len(SQLBUILD) - 5)
 
 
         Try
-            Dim x As String = "Archivist"
-            ' The query runs on a pool thread. DBListFound reads SQLBUILD from the field, so it
-            ' has to be fully built before this call.
+            ' The query runs on a pool thread, which is handed the query built here. Every change
+            ' builds SQLBUILD anew, so a search whose own query it no longer holds has been
+            ' replaced by a newer one.
+            Dim x As String = SQLBUILD
             ThreadPool.QueueUserWorkItem(AddressOf DBListFound, x)
             Thread.Sleep(50)
         Catch ex As Exception
@@ -387,18 +390,18 @@ Partial Public Class Form1
         End Try
 
     End Sub
-    Public Sub DBListFound()
+    Public Sub DBListFound(ByVal query As Object)
 
         If badreg Then Exit Sub
 
 
         ' Both forms of an empty query stop here, so clearing every filter leaves the result
         ' panels empty instead of listing the whole table.
-        If SQLBUILD = "Select * from AVCOVERMETADATA w" Or SQLBUILD = "Select * from AVCOVERMETADATA where " Then
+        If query = "Select * from AVCOVERMETADATA w" Or query = "Select * from AVCOVERMETADATA where " Then
             Exit Sub
         End If
 
-        Dim ordered As String = SQLBUILD & " ORDER BY filename"
+        Dim ordered As String = query & " ORDER BY filename"
 
         Dim connection As System.Data.OleDb.OleDbConnection
         Dim ConnString As String
@@ -423,121 +426,132 @@ Partial Public Class Form1
                 connection.Close()
                 Exit While
             End If
-            fileloc = reader("filelocation")
+            ' A newer search has replaced this one: it adds nothing more.
+            If query IsNot SQLBUILD Then Exit While
+            ' A row that can't be read or shown is left out, and the listing goes on.
+            Try
+                fileloc = reader("filelocation")
 
-            ' Rows whose file is gone still get a bordered placeholder whose tooltip shows the
-            ' path, so missing files stay visible in the results.
-            If FileIO.FileSystem.FileExists(fileloc) Then
+                ' Rows whose file is gone still get a bordered placeholder whose tooltip shows the
+                ' path, so missing files stay visible in the results.
+                If FileIO.FileSystem.FileExists(fileloc) Then
 
-                Dim thumbnail As New PictureBox
-                Dim pb2 As New PictureBox
-                Dim filen As String
+                    Dim thumbnail As New PictureBox
+                    Dim pb2 As New PictureBox
+                    Dim filen As String
 
-                ' The shell object is disposed once both thumbnails have been taken from it.
-                Using IElockerselect = ShellFile.FromFilePath(fileloc)
+                    ' The shell object is disposed once both thumbnails have been taken from it.
+                    Using IElockerselect = ShellFile.FromFilePath(fileloc)
 
-                    filen = IO.Path.GetFileName(fileloc)
+                        filen = IO.Path.GetFileName(fileloc)
+
+                        thumbnail.Size = New Size(150, 200)
+                        thumbnail.SizeMode = PictureBoxSizeMode.Zoom
+                        thumbnail.Image = drawreflection(IElockerselect.Thumbnail.LargeBitmap, Color.White)
+                        ' Name carries the full path of the media file.
+                        thumbnail.Name = fileloc
+
+                        pb2.Size = New Size(75, 75)
+                        pb2.SizeMode = PictureBoxSizeMode.Zoom
+                        pb2.Image = drawreflection(IElockerselect.Thumbnail.LargeBitmap, Color.White)
+                        pb2.Name = fileloc
+                        ' Each result carries the query that found it.
+                        thumbnail.Tag = query
+                        pb2.Tag = query
+
+                        AddHandler pb2.Click, AddressOf Show_Thumb_Click
+                        AddHandler pb2.MouseEnter, AddressOf FlowQuick_MouseEnter
+
+
+                        ' Chr(13) breaks the tooltip into lines.
+                        thumb_tip.SetToolTip(pb2, reader("genre") & Chr(13) & reader("rated") & Chr(13) & reader("yearmade") & Chr(13) & reader("director") & Chr(13) & Chr(13) & "-Click for More...")
+                        thumb_tip.SetToolTip(thumbnail, _
+                        "" & filen & Chr(13) & _
+                        "Size: " & GetMediaInfo(fileloc, 1) & Chr(13) & _
+                        "Duration: " & reader("runtime") & Chr(13) & Chr(13) & _
+                        "-Click for Details" & Chr(13) & Chr(13) & _
+                        "-Double Click to Play" & Chr(13) & Chr(13) & _
+                        "-Right Click for More..." _
+                        )
+
+                        ' searchchkOnly shows a selection box on each thumbnail, and searchchkALL also
+                        ' pre-checks it.
+                        If searchchkOnly = True Then
+
+                            Dim Mychk As New CheckBox
+
+                            If searchchkALL = True Then
+                                Mychk.Checked = True
+                            End If
+
+                            Mychk.BackColor = Color.Transparent
+                            Mychk.Location = New Point(5, 2)
+                            Mychk.Size = New Size(15, 15)
+                            thumbnail.Controls.Add(Mychk)
+                            ' The checkbox is the thumbnail's only child, so Controls(0) is that
+                            ' checkbox. Its Name holds the record ID.
+                            thumbnail.Controls(0).Name = reader("ID")
+
+                        End If
+
+
+                        AddHandler thumbnail.DoubleClick, AddressOf Thumb_DoubleClick
+                        AddHandler thumbnail.Click, AddressOf Show_Thumb_Click
+
+                        ' This runs on a pool thread, so adding to the panel goes through Invoke onto
+                        ' the UI thread.
+                        If Me.FoundMediaTN.InvokeRequired Then
+                            Dim d As New UpdatePictureBoxDelegate(AddressOf UpdatePictureBoxSearch)
+                            Me.FoundMediaTN.Invoke(d, New Object() {thumbnail})
+                        Else
+                            UpdatePictureBoxSearch(thumbnail)
+                        End If
+
+                        If Me.FlowQuick.InvokeRequired Then
+                            Dim d As New UpdatePictureBoxDelegate(AddressOf UpdatePictureBoxSearchMini)
+                            Me.FlowQuick.Invoke(d, New Object() {pb2})
+                        Else
+                            UpdatePictureBoxSearchMini(pb2)
+                        End If
+
+
+                    End Using
+                Else
+                    Dim thumbnail As New PictureBox
+                    Dim pb2 As New PictureBox
 
                     thumbnail.Size = New Size(150, 200)
                     thumbnail.SizeMode = PictureBoxSizeMode.Zoom
-                    thumbnail.Image = drawreflection(IElockerselect.Thumbnail.LargeBitmap, Color.White)
-                    ' Name carries the full path of the media file.
+                    thumbnail.BorderStyle = BorderStyle.FixedSingle
                     thumbnail.Name = fileloc
+                    thumbnail.Tag = query
 
-                    pb2.Size = New Size(75, 75)
-                    pb2.SizeMode = PictureBoxSizeMode.Zoom
-                    pb2.Image = drawreflection(IElockerselect.Thumbnail.LargeBitmap, Color.White)
-                    pb2.Name = fileloc
+                    thumb_tip.SetToolTip(thumbnail, "Path: " & fileloc & Chr(13) & Chr(13) & "-File does not exists")
 
-                    AddHandler pb2.Click, AddressOf Show_Thumb_Click
-                    AddHandler pb2.MouseEnter, AddressOf FlowQuick_MouseEnter
-
-
-                    ' Chr(13) breaks the tooltip into lines.
-                    thumb_tip.SetToolTip(pb2, reader("genre") & Chr(13) & reader("rated") & Chr(13) & reader("yearmade") & Chr(13) & reader("director") & Chr(13) & Chr(13) & "-Click for More...")
-                    thumb_tip.SetToolTip(thumbnail, _
-                    "" & filen & Chr(13) & _
-                    "Size: " & GetMediaInfo(fileloc, 1) & Chr(13) & _
-                    "Duration: " & reader("runtime") & Chr(13) & Chr(13) & _
-                    "-Click for Details" & Chr(13) & Chr(13) & _
-                    "-Double Click to Play" & Chr(13) & Chr(13) & _
-                    "-Right Click for More..." _
-                    )
-
-                    ' searchchkOnly shows a selection box on each thumbnail, and searchchkALL also
-                    ' pre-checks it.
-                    If searchchkOnly = True Then
-
-                        Dim Mychk As New CheckBox
-
-                        If searchchkALL = True Then
-                            Mychk.Checked = True
-                        End If
-
-                        Mychk.BackColor = Color.Transparent
-                        Mychk.Location = New Point(5, 2)
-                        Mychk.Size = New Size(15, 15)
-                        thumbnail.Controls.Add(Mychk)
-                        ' The checkbox is the thumbnail's only child, so Controls(0) is that
-                        ' checkbox. Its Name holds the record ID.
-                        thumbnail.Controls(0).Name = reader("ID")
-
-                    End If
-
-
-                    AddHandler thumbnail.DoubleClick, AddressOf Thumb_DoubleClick
-                    AddHandler thumbnail.Click, AddressOf Show_Thumb_Click
-
-                    ' This runs on a pool thread, so adding to the panel goes through Invoke onto
-                    ' the UI thread.
                     If Me.FoundMediaTN.InvokeRequired Then
                         Dim d As New UpdatePictureBoxDelegate(AddressOf UpdatePictureBoxSearch)
                         Me.FoundMediaTN.Invoke(d, New Object() {thumbnail})
                     Else
-                        Me.FoundMediaTN.Controls.Add(thumbnail)
+                        UpdatePictureBoxSearch(thumbnail)
                     End If
+
+                    pb2.Size = New Size(75, 75)
+                    pb2.SizeMode = PictureBoxSizeMode.AutoSize
+                    pb2.BorderStyle = BorderStyle.FixedSingle
+                    pb2.Name = fileloc
+                    pb2.Tag = query
+                    thumb_tip.SetToolTip(pb2, "Path: " & fileloc & Chr(13) & Chr(13) & "-File does not exists")
 
                     If Me.FlowQuick.InvokeRequired Then
                         Dim d As New UpdatePictureBoxDelegate(AddressOf UpdatePictureBoxSearchMini)
                         Me.FlowQuick.Invoke(d, New Object() {pb2})
                     Else
-                        Me.FlowQuick.Controls.Add(pb2)
+                        UpdatePictureBoxSearchMini(pb2)
                     End If
 
-
-                End Using
-            Else
-                Dim thumbnail As New PictureBox
-                Dim pb2 As New PictureBox
-
-                thumbnail.Size = New Size(150, 200)
-                thumbnail.SizeMode = PictureBoxSizeMode.Zoom
-                thumbnail.BorderStyle = BorderStyle.FixedSingle
-                thumbnail.Name = fileloc
-
-                thumb_tip.SetToolTip(thumbnail, "Path: " & fileloc & Chr(13) & Chr(13) & "-File does not exists")
-
-                If Me.FoundMediaTN.InvokeRequired Then
-                    Dim d As New UpdatePictureBoxDelegate(AddressOf UpdatePictureBoxSearch)
-                    Me.FoundMediaTN.Invoke(d, New Object() {thumbnail})
-                Else
-                    Me.FoundMediaTN.Controls.Add(thumbnail)
                 End If
-
-                pb2.Size = New Size(75, 75)
-                pb2.SizeMode = PictureBoxSizeMode.AutoSize
-                pb2.BorderStyle = BorderStyle.FixedSingle
-                pb2.Name = fileloc
-                thumb_tip.SetToolTip(pb2, "Path: " & fileloc & Chr(13) & Chr(13) & "-File does not exists")
-
-                If Me.FlowQuick.InvokeRequired Then
-                    Dim d As New UpdatePictureBoxDelegate(AddressOf UpdatePictureBoxSearchMini)
-                    Me.FlowQuick.Invoke(d, New Object() {pb2})
-                Else
-                    Me.FlowQuick.Controls.Add(pb2)
-                End If
-
-            End If
+            Catch
+            End Try
 
         End While
 

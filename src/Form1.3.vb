@@ -90,8 +90,12 @@ Partial Public Class Form1
             ' Only LOAD clears the convert panel; other sources append to the list.
             FinalConvert.Controls.Clear()
             DIRwork.AddRange(Directory.GetFiles(dirthm))
+            ' A subfolder that can't be listed is skipped.
             For Each filesdir In Directory.GetDirectories(dirthm)
-                DIRwork.AddRange(Directory.GetFiles(filesdir))
+                Try
+                    DIRwork.AddRange(Directory.GetFiles(filesdir))
+                Catch
+                End Try
             Next
         Else
             For inum = 0 To FoundMediaTN.Controls.Count - 1
@@ -196,10 +200,14 @@ Partial Public Class Form1
 
         ' ReadToEnd blocks until the encoder closes its output.
         Dim rawdata As String = ConsoleApp.StandardOutput.ReadToEnd
+        ConsoleApp.Dispose()
         Dim sepdata() As String
         sepdata = Split(rawdata, vbLf)
         Dim formatcount As Integer
         Dim formatname As String
+        ' The list is filled afresh, keeping the chosen format.
+        Dim chosenformat As Object = MediaFormat.SelectedItem
+        MediaFormat.Items.Clear()
         For formatcount = 4 To sepdata.Length - 1
             Try
                 formatname = Mid(sepdata(formatcount), 5, sepdata(formatcount).Length)
@@ -216,6 +224,7 @@ Partial Public Class Form1
             Catch
             End Try
         Next
+        MediaFormat.SelectedItem = chosenformat
         Dim RRvalue2 As String = String.Empty
         Dim regkeys2 As RegistryKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\\OWL2", False)
         ' Saved switches are one string split on "|". A leading "|" gives a blank first entry.

@@ -93,11 +93,7 @@ Partial Public Class Form1
 
                 End Using
             Catch
-                filecount = 0
-                If pause = True Then
-                    pause = False
-                    readoutput.Enabled = False
-                End If
+                ' No thumbnail for this row (its output was not made); the next row follows.
                 stopWatch.Reset()
                 stopWatch.Stop()
             End Try
@@ -130,7 +126,7 @@ Partial Public Class Form1
         ' The scroll value shrinks the width from the source width. For example, 1920 with a value
         ' of 320 gives 1600.
         txtVideoW.Text = CStr(gblwidth - VideoAspectWH.Value)
-        Dim tempn As Integer = Val(gblheight / gblwidth) * Val(CDbl(txtVideoW.Text) - VideoAspectWH.Value)
+        Dim tempn As Integer = Val(gblheight / gblwidth) * Val(txtVideoW.Text)
         txtVideoH.Text = CStr(tempn)
     End Sub
     Private Sub VideoAspect_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VideoAspect.CheckedChanged
@@ -196,6 +192,7 @@ Partial Public Class Form1
                 .Start()
             End With
             Dim sOutput As String = oProcess.StandardOutput.ReadToEnd()
+            oProcess.Dispose()
             Dim lines() As String = Split(sOutput, Chr(10))
 
             Dim tempLine As String
@@ -241,6 +238,7 @@ Partial Public Class Form1
                 .Start()
             End With
             Dim sOutput As String = oProcess.StandardOutput.ReadToEnd()
+            oProcess.Dispose()
             Dim lines() As String = Split(sOutput, Chr(10))
 
             Dim tempLine As String
@@ -277,11 +275,13 @@ Partial Public Class Form1
     End Sub
 
 
+    ' A search's result is shown only while SQLBUILD still holds that search's query, so a search
+    ' that a newer one has replaced adds nothing after the panels were cleared.
     Private Sub UpdatePictureBoxSearch(ByVal image As PictureBox)
-        FoundMediaTN.Controls.Add(image)
+        If image.Tag Is SQLBUILD Then FoundMediaTN.Controls.Add(image)
     End Sub
     Private Sub UpdatePictureBoxSearchMini(ByVal image As PictureBox)
-        FlowQuick.Controls.Add(image)
+        If image.Tag Is SQLBUILD Then FlowQuick.Controls.Add(image)
     End Sub
 
     Private Sub StartToolStripMenuItem_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StartToolStripMenuItem.Click

@@ -19,8 +19,11 @@ Namespace Microsoft.WindowsAPICodePack.Shell
             Thumbnail = New ShellThumbnail(path)
         End Sub
 
+        ''' <summary>As the shell's own: a file that isn't there has no shell item.</summary>
         Public Shared Function FromFilePath(ByVal path As String) As ShellFile
-            Return New ShellFile(path.Replace("\"c, "/"c))
+            path = path.Replace("\"c, "/"c)
+            If Not IO.File.Exists(path) Then Throw New FileNotFoundException("The file was not found.", path)
+            Return New ShellFile(path)
         End Function
 
         Public Sub Dispose() Implements IDisposable.Dispose

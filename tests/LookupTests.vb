@@ -55,8 +55,9 @@ Public Class LookupTests
         Dim art As System.Collections.ArrayList = AutoCover(app, folder, "CoverOnlyToolStripMenuItem_Click")
         Assert.Contains("http://ia.media-imdb.com/images/M/Alpha%20Movie_poster.jpg|" & Path.Combine(folder, "Alpha Movie.mp4"), art.Cast(Of String)())
         Assert.Contains("http://ia.media-imdb.com/images/M/Beta_poster.jpg|" & Path.Combine(folder, "Beta.m4v"), art.Cast(Of String)())
+        Assert.Equal(2, art.Count)
         Assert.Empty(CType(app.Field("holdmeta"), System.Collections.ArrayList))
-        Assert.NotEmpty(CType(app.Field("addborder"), System.Collections.ArrayList))
+        Assert.Equal(2, CType(app.Field("addborder"), System.Collections.ArrayList).Count)
     End Sub
 
     <Fact>

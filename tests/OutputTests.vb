@@ -69,6 +69,9 @@ Public Class OutputTests
         app.Form.txtVideoW.Text = "160"
         app.Form.VideoAspect.Checked = True
         Assert.Equal("120", app.Form.txtVideoH.Text)
+        app.Form.VideoAspectWH.Value = 80
+        app.Call("VideoAspectWH_Scroll", app.Form.VideoAspectWH, New ScrollEventArgs(ScrollEventType.ThumbPosition, 80))
+        Assert.Equal({"240", "180"}, {app.Form.txtVideoW.Text, app.Form.txtVideoH.Text})
         app.Form.VideoAspect.Checked = False
         Assert.Equal({"320", "240"}, {app.Form.txtVideoW.Text, app.Form.txtVideoH.Text})
 

@@ -7,7 +7,7 @@ Public Class SearchTests
         If Directory.Exists(folder) Then Directory.Delete(folder, True)
         Program.MakeMedia(Path.Combine(folder, "Drama One.mp4"), "testsrc=d=1:s=320x240", "sine=d=1", "-metadata genre=Drama -metadata date=2005 -metadata ""comment=(PG-13) A story of ships""")
         Program.MakeMedia(Path.Combine(folder, "Comedy Two.mp4"), "testsrc=d=1:s=160x120", "sine=d=1", "-metadata genre=Comedy -metadata date=2010 -metadata ""comment=A funny tale""")
-        Program.MakeMedia(Path.Combine(folder, "song.mp3"), "sine=d=1", "-metadata genre=Rock -metadata date=1999")
+        Program.MakeMedia(Path.Combine(folder, "Tom & Jerry's song.mp3"), "sine=d=1", "-metadata genre=Rock -metadata date=1999")
         File.WriteAllText(Path.Combine(folder, "notes.txt"), "not media")
         Return folder
     End Function
@@ -57,6 +57,9 @@ Public Class SearchTests
         Choose(app, app.Form.CBGenre, "Drama")
         Assert.Equal({Path.Combine(media, "Drama One.mp4")}, Results(app, 1).Select(Function(r) r.Name))
         Assert.Single(app.Form.FlowQuick.Controls)
+        ' Words narrow the chosen filters: a word's match alone doesn't list a file.
+        Assert.Equal({Path.Combine(media, "Drama One.mp4")}, Find(app, "One, Two", 1).Select(Function(r) r.Name))
+        app.Form.SearchDBD.Text = ""
 
         Choose(app, app.Form.CBGenre, "")
         Choose(app, app.Form.CBYear, "2005")
@@ -67,6 +70,37 @@ Public Class SearchTests
         Choose(app, app.Form.CBYear, "")
         Assert.Equal({Path.Combine(media, "Comedy Two.mp4")}, Find(app, "funny", 1).Select(Function(r) r.Name))
         Assert.Equal(2, Find(app, "ships, Comedy", 2).Count)
+    End Sub
+
+    <Fact>
+    Public Sub RefreshingWithSearchWordsListsEachResultOnce()
+        Dim app As Program = Catalogue()
+        app.Form.SearchDBD.Text = "mp"
+        app.Call("Button4_Click", Nothing, EventArgs.Empty)
+        Results(app, 3)
+        app.Wait(3000)
+        Assert.Equal(3, app.Form.FoundMediaTN.Controls.Count)
+    End Sub
+
+    <Fact>
+    Public Sub EverySizeIsListedAndFindsItsFile()
+        Dim app As Program = Catalogue()
+        Dim big As String = Program.MakeMedia(Path.Combine(Path.GetTempPath(), "searchsizes", "Big.mp4"), "testsrc=d=1:s=160x120", "-movflags +faststart")
+        Using grow As New FileStream(big, FileMode.Open)
+            grow.SetLength(3000000000L)
+        End Using
+        app.SetField("DB_filecont", New System.Collections.ArrayList({big}))
+        app.Call("insert_into_files", "Archivist")
+        app.Call("Button4_Click", Nothing, EventArgs.Empty)
+        app.Wait(300)
+        Dim sizes As List(Of String) = app.Form.CBGB.Items.Cast(Of String)().ToList()
+        Assert.Equal(5, sizes.Count)
+        Assert.Equal("2.79 GB", sizes.Last())
+        For Each size As String In sizes.Skip(1)
+            Choose(app, app.Form.CBGB, size)
+            Dim shown As String = Results(app, 1).Single().Name
+            Assert.Equal(size, Form1.FormatFileSize(New FileInfo(shown).Length))
+        Next
     End Sub
 
     <Fact>

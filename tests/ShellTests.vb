@@ -111,8 +111,12 @@ Public Class ShellTests
         app.SetField("dirthm", Path.Combine(media, "sub"))
         app.SetField("fillarray", "LOAD")
         app.Form.dodrop()
-        app.Form.dodrop()
+        ' A row that can't be converted in between: the rows after it are still converted.
+        app.Call("DropListView_dragdrop", app.Form.DropMediaLV, New DragEventArgs(New DataObject(DataFormats.FileDrop, {Path.Combine(media, "notes.txt")}), 0, 0, 0, DragDropEffects.Move, DragDropEffects.Move))
         Rows(app, 2)
+        app.SetField("fillarray", "LOAD")
+        app.Form.dodrop()
+        Rows(app, 3)
         app.Form.mdestfolder.Text = destination
         app.Form.MediaFormat.Items.AddRange({"", "mp4             MP4 (MPEG-4 Part 14)"})
         app.Form.MediaFormat.SelectedIndex = 1
@@ -125,7 +129,7 @@ Public Class ShellTests
         Dim made As String = Path.Combine(destination, "beta.mp4")
         Assert.Equal("80", app.Form.GetMediaInfo(made, 285))
         Assert.Equal("00:00:01", app.Form.GetMediaInfo(made, 27))
-        Dim row As ListViewItem = app.Form.DropMediaLV.Items(1)
+        Dim row As ListViewItem = app.Form.DropMediaLV.Items(2)
         Assert.Equal(destination, row.SubItems(5).Text)
         Assert.Matches("^\d+ %$", row.SubItems(8).Text)
         Assert.Matches("^00:00:\d\d\.\d\d$", row.SubItems(9).Text)
