@@ -262,9 +262,8 @@ Partial Public Class Form1
     Private Sub Picture_dragdrop(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles thumb_pic.DragDrop
 
         directfile = e.Data.GetData(DataFormats.FileDrop) 'THIS GETS THE FILENAME AND LOCATION FROM THE EXPLORER
-        ' Only the first dropped file is tested. The extension check is case-sensitive apart from
-        ' the listed all-lower and all-upper spellings, so ".Jpg" is rejected.
-        If directfile(0).Contains(".jpg") Or directfile(0).Contains(".png") Or directfile(0).Contains(".jpeg") Or directfile(0).Contains(".JPG") Or directfile(0).Contains(".PNG") Or directfile(0).Contains(".JPEG") Then Image_Thumb_Click(sender, e) Else MsgBox("Only .jpg or .png files allowed.", MsgBoxStyle.Exclamation, "Bad Image Type")
+        ' Only the first dropped file is tested: its extension, in any letter case.
+        If LCase(Path.GetExtension(directfile(0))) = ".jpg" Or LCase(Path.GetExtension(directfile(0))) = ".png" Or LCase(Path.GetExtension(directfile(0))) = ".jpeg" Then Image_Thumb_Click(sender, e) Else MsgBox("Only .jpg or .png files allowed.", MsgBoxStyle.Exclamation, "Bad Image Type")
 
     End Sub
 
@@ -334,11 +333,11 @@ Partial Public Class Form1
 
     Sub skinclick(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim message As String = DirectCast(sender, ToolStripMenuItem).Name
-        ' The MsgBox style flags are added together into one value.
+        ' The MsgBox style flags are added together into one value: Yes and No, with a question mark.
         Dim skinreply As Integer = MsgBox("Are you sure?  " + vbLf + vbLf + _
                                               "This will change the skin (look and feel) of the application to " + message + vbLf + vbLf + _
                                               "Note: This action will restart the application! Complete any unfinished process before proceeding.", _
-                                               vbCritical + vbYesNo + vbQuestion, "Confirm New Skin")
+                                               vbYesNo + vbQuestion, "Confirm New Skin")
         If skinreply = vbYes Then
 
             'DELETE THE SKIN DIRECTORY
@@ -357,11 +356,14 @@ Partial Public Class Form1
             Dim rar As Object
             ' The skin archive is renamed to .zip so the Windows shell opens it as a zipped
             ' folder. CopyHere option 4 hides the progress dialog. The file is renamed back to
-            ' av.dll straight afterwards so it sits under its usual name on the next switch.
+            ' av.dll once the chosen skin is out, so it sits under its usual name on the next switch.
             Rename(appstart + "\av.dll", appstart + "\av.zip")
 
             rar = SApp.NameSpace(appstart + "\av.zip")
             fol.CopyHere(rar.Items, 4)
+            ' CopyHere returns while the shell may still be unpacking, so the chosen skin is waited
+            ' for (ten seconds at most) before the archive is renamed back.
+            SpinWait.SpinUntil(Function() IO.File.Exists(appstart + "\Skin\" + message + ".skf"), 10000)
 
             Rename(appstart + "\av.zip", appstart + "\av.dll")
 

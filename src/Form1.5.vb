@@ -23,8 +23,12 @@ Partial Public Class Form1
 
                 dirArr = Directory.GetDirectories(dirthm)
                 Dim qw As String
+                ' A subfolder that can't be listed is skipped.
                 For Each qw In dirArr
-                    FLList.AddRange(IO.Directory.GetFiles(qw))
+                    Try
+                        FLList.AddRange(IO.Directory.GetFiles(qw))
+                    Catch
+                    End Try
                 Next
             End If
 
@@ -245,7 +249,7 @@ Partial Public Class Form1
         ' Any result other than Cancel saves. A failed save is silently ignored.
         If SFD.ShowDialog() <> Windows.Forms.DialogResult.Cancel Then
             Try
-                thumb_pic.Image.Save(SFD.FileName)
+                thumb_pic.Image.Save(SFD.FileName, Imaging.ImageFormat.Jpeg)
             Catch ex As Exception
             End Try
 
@@ -289,9 +293,8 @@ Partial Public Class Form1
                         thumb_pic.Image = HoldFI.Thumbnail.ExtraLargeBitmap
                         thumb_pic.SizeMode = PictureBoxSizeMode.Zoom
 
-                        ' The extension test is a case-sensitive substring match on the whole
-                        ' path.
-                        If selectname.Contains(".mp3") Or selectname.Contains(".m4a") Then
+                        ' The file's extension decides, in any letter case.
+                        If LCase(Path.GetExtension(selectname)) = ".mp3" Or LCase(Path.GetExtension(selectname)) = ".m4a" Then
                             ' Audio files get a clickable preview in place of the name lookup
                             ' button.
                             namelookup.Enabled = False
@@ -335,7 +338,7 @@ Partial Public Class Form1
 
             Else
 
-                If selectname.Contains(".mp3") Or selectname.Contains(".m4a") Then
+                If LCase(Path.GetExtension(selectname)) = ".mp3" Or LCase(Path.GetExtension(selectname)) = ".m4a" Then
                     Try
                         namelookup.Enabled = False
                         Dim PBVC As New PictureBox
@@ -350,6 +353,8 @@ Partial Public Class Form1
                         PBVC.SizeMode = PictureBoxSizeMode.Zoom
                         PBVC.Size = New Size(150, 200)
                         thumb_tip.SetToolTip(PBVC, "Click to Select this or Other Images and Metadata")
+                        ' The first bitmap has read the stream to its end.
+                        MeS.Position = 0
                         thumb_pic.Image = New Bitmap(MeS)
                         thumb_pic.SizeMode = PictureBoxSizeMode.Zoom
                         Dim checkboxes As New CheckBox
@@ -378,13 +383,16 @@ Partial Public Class Form1
                         foundmov.Controls.Clear()
                         clearfields()
 
-                        Dim HoldFI As ShellFile = ShellFile.FromFilePath(selectname)
                         Try
-                            thumb_tip.SetToolTip(thumb_pic, "" & selectname)
-                            thumb_pic.Image = HoldFI.Thumbnail.ExtraLargeBitmap
-                            thumb_pic.SizeMode = PictureBoxSizeMode.Zoom
-                        Finally
-                            If Not (HoldFI Is Nothing) Then DirectCast(HoldFI, IDisposable).Dispose()
+                            Dim HoldFI As ShellFile = ShellFile.FromFilePath(selectname)
+                            Try
+                                thumb_tip.SetToolTip(thumb_pic, "" & selectname)
+                                thumb_pic.Image = HoldFI.Thumbnail.ExtraLargeBitmap
+                                thumb_pic.SizeMode = PictureBoxSizeMode.Zoom
+                            Finally
+                                If Not (HoldFI Is Nothing) Then DirectCast(HoldFI, IDisposable).Dispose()
+                            End Try
+                        Catch
                         End Try
                     End Try
 
@@ -429,7 +437,7 @@ Partial Public Class Form1
             populatedata(selectname)
 
             ' Audio files stop here, so only other media go on to the online lookup below.
-            If selectname.Contains(".mp3") Or selectname.Contains(".m4a") Then Exit Sub
+            If LCase(Path.GetExtension(selectname)) = ".mp3" Or LCase(Path.GetExtension(selectname)) = ".m4a" Then Exit Sub
 
             LookupName = selectname
             LookupName = IO.Path.GetFileName(selectname)

@@ -37,8 +37,8 @@ Partial Public Class Form1
                 e = -1
             End If
 
-            ' This is a substring match, so the first entry whose text contains the path wins.
-            If InStr(holdmeta(xxx), MEDIAselectname) > 0 Then
+            ' The entry whose path field, after any "MARK|", is this path.
+            If InStr(holdmeta(xxx), "MARK|" & MEDIAselectname & "|") = 1 Or InStr(holdmeta(xxx), MEDIAselectname & "|") = 1 Then
 
                 clearfields()
                 Dim meta() As String = Split(holdmeta(xxx), "|")
@@ -55,9 +55,8 @@ Partial Public Class Form1
         Next
 
         ' LastIndexOf is 0-based and Mid is 1-based, so +2 starts just after the dot. "a.mp3"
-        ' gives index 1, start 3, "mp3". The test is case-sensitive, so "MP3" goes to the
-        ' AtomicParsley branch.
-        Dim meee As String = Mid(MEDIAselectname, MEDIAselectname.LastIndexOf(".") + 2, 3)
+        ' gives index 1, start 3, "mp3"; "MP3" is taken in lower case.
+        Dim meee As String = LCase(Mid(MEDIAselectname, MEDIAselectname.LastIndexOf(".") + 2, 3))
         If meee = "mp3" Then
             clearfields()
             ' A failed read is ignored, and the properties below are still read from Musicinfo.
@@ -136,6 +135,7 @@ Partial Public Class Form1
             ' Splitting on "Atom" leaves one tag per piece, each in the form <key>" contains:
             ' <value>.
             Dim pout() As String = Split(p.StandardOutput.ReadToEnd, "Atom")
+            p.Dispose()
             For Each piece As String In pout
                 ' These keys must match the output text exactly as read from standard output,
                 ' including any leading characters before the atom name.
@@ -334,7 +334,7 @@ Partial Public Class Form1
 
            
 
-            Dim strurl As String = "http://www.google.com/search?hl=en&biw=1107&bih=796&gbv=2&tbm=isch&sa=1&q=" & Replace(name, " ", "+") & "&" & end2
+            Dim strurl As String = "http://www.google.com/search?hl=en&biw=1107&bih=796&gbv=2&tbm=isch&sa=1&q=" & System.Web.HttpUtility.UrlEncode(name) & "&" & end2
             ' Navigate returns before the page loads, so clearing artwork here runs before any
             ' results arrive.
             wb1.Navigate(strurl)
@@ -467,7 +467,7 @@ Partial Public Class Form1
         If stopworking Then Exit Sub
         Dim ctlindex As Integer
         Try
-            For ctlindex = 0 To thumb_pic.Controls.Count - 1
+            For ctlindex = thumb_pic.Controls.Count - 1 To 0 Step -1
                 thumb_pic.Controls.RemoveAt(ctlindex)
             Next
         Catch

@@ -27,7 +27,9 @@ Partial Public Class Form1
                 thumbpic = FL.Controls.Item(addborder(i))
                 Dim area As Rectangle = FL.Controls.Item(addborder(i)).ClientRectangle
                 area.Inflate(0, 0)
-                ControlPaint.DrawBorder(FL.Controls.Item(addborder(i)).CreateGraphics, area, Color.Red, Windows.Forms.ButtonBorderStyle.Solid)
+                Using border As Graphics = FL.Controls.Item(addborder(i)).CreateGraphics
+                    ControlPaint.DrawBorder(border, area, Color.Red, Windows.Forms.ButtonBorderStyle.Solid)
+                End Using
             Catch
             End Try
 
@@ -58,13 +60,15 @@ Partial Public Class Form1
 
         Try
 
+            ' With no file chosen nothing is marked; the Catch asks for a file.
+            If selectname = "" Then Throw New InvalidOperationException("No file selected")
             ToolStripMenuItem2.Enabled = True
 
             For i As Integer = 0 To holdmeta.Count - 1
 
-                ' Entries are matched by substring search on selectname, and only the first match
-                ' is replaced, so each file keeps one record.
-                If InStr(holdmeta(i), selectname) > 0 Then 'found old meta
+                ' Entries are matched by their path field, after any "MARK|", and only the first
+                ' match is replaced, so each file keeps one record.
+                If InStr(holdmeta(i), "MARK|" & selectname & "|") = 1 Or InStr(holdmeta(i), selectname & "|") = 1 Then 'found old meta
                     holdmeta.RemoveAt(i)
                     Exit For
                 End If
@@ -86,8 +90,7 @@ Partial Public Class Form1
             GBINFO.Enabled = False : GBVIDEO.Enabled = False
 
         Catch
-            ' Any exception in marking lands here, including selectname.ToString when selectname
-            ' is Nothing because no file has been chosen.
+            ' Any exception in marking lands here, including the one for no chosen file.
             MsgBox("Please select a file.", MsgBoxStyle.Exclamation, "No file selected")
 
 
@@ -104,7 +107,7 @@ Partial Public Class Form1
         Dim extdata As String = String.Empty
         For i As Integer = 0 To holdmeta.Count - 1
 
-            If InStr(holdmeta(i), selectname) > 0 Then
+            If InStr(holdmeta(i), "MARK|" & selectname & "|") = 1 Then
                 ' Mid from position 6 drops the five-character "MARK|" prefix, so "MARK|a.mp3|..."
                 ' becomes "a.mp3|...". The entry is re-added at the end, keeping its data but no
                 ' longer marked.

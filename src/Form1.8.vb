@@ -46,6 +46,7 @@ Partial Public Class Form1
                 clientimg.DownloadFile(Trim(items(0)), tempimageloc)
                 clientimg.Dispose()
             Catch
+                clientimg.Dispose()
                 ' If the download fails, items(0) is taken as a local file. If that file does not
                 ' exist either, blank.jpg in the application folder is used.
                 tempimageloc = items(0)
@@ -58,7 +59,7 @@ Partial Public Class Form1
             'add line to file for writing
             'make array of files along with metadata
 
-            Dim ft As String = Mid(items(1), items(1).LastIndexOf(".") + 2, 3)
+            Dim ft As String = LCase(Mid(items(1), items(1).LastIndexOf(".") + 2, 3))
 
             If ft = "mp3" Then
                 'do special mp3 artwork handling code here
@@ -69,7 +70,9 @@ Partial Public Class Form1
                 End If
 
 
-                currentpic.Image = New Bitmap(tempimageloc)
+                ' Pictures are made from the file's bytes, so the file stays free for the next
+                ' download into the same name.
+                currentpic.Image = New Bitmap(New MemoryStream(IO.File.ReadAllBytes(tempimageloc)))
                 currentpic.ImageLocation = tempimageloc
 
                 mfilename.Text = items(1).Substring(items(1).LastIndexOf("\") + 1, items(1).Length - items(1).LastIndexOf("\") - 1)
@@ -135,7 +138,7 @@ Partial Public Class Form1
                 Dim pframe As New ID3PictureFrame
 
                 ' Open a pre-existing image file (in this case, a jpeg file).
-                Dim img As Image = Image.FromFile(tempimageloc)
+                Dim img As Image = Image.FromStream(New MemoryStream(IO.File.ReadAllBytes(tempimageloc)))
                 ' Set the Picture property to a Bitmap object.
                 With pframe
                     .Picture = img
@@ -219,7 +222,7 @@ Partial Public Class Form1
                         Try
                             Musicinfo.Write()
                         Catch ex As Exception
-
+                            MsgBox(ex.Message, MsgBoxStyle.Critical, "Write Error")
                         End Try
 
 
@@ -237,29 +240,28 @@ Partial Public Class Form1
                     End If
 
                 Catch ex As Exception
-
+                    MsgBox(ex.Message, MsgBoxStyle.Critical, "Write Error")
                 End Try
 
                 'gimme a MP3 guid
                 'rename file new guid
                 'copy temp file to location
                 'delete renamed temp file
+                Dim g As System.Guid = Guid.NewGuid
+                Dim sGuid As String = g.ToString()
                 Try
-
-
-                    Dim g As System.Guid = Guid.NewGuid
-                    Dim sGuid As String = g.ToString()
 
                     ' The original is first renamed to a GUID name in the same folder, then
                     ' replaced by the tagged copy, and then the renamed original is deleted. The
-                    ' original stays on disk until the copy has been made. All errors here are
-                    ' swallowed.
+                    ' original stays on disk until the copy has been made. If the copy can't take
+                    ' its place, the original gets its name back and the error is shown.
                     FileIO.FileSystem.RenameFile(items(1), sGuid.ToString & ".mp3")
                     FileIO.FileSystem.CopyFile(temploc & FileIO.FileSystem.GetName(items(1)), items(1), True)
                     FileIO.FileSystem.DeleteFile(Mid(items(1), 1, items(1).LastIndexOf(IO.Path.DirectorySeparatorChar) + 1) & sGuid.ToString & ".mp3", FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
 
                 Catch ex As Exception
-
+                    If Not FileIO.FileSystem.FileExists(items(1)) Then FileIO.FileSystem.RenameFile(Mid(items(1), 1, items(1).LastIndexOf(IO.Path.DirectorySeparatorChar) + 1) & sGuid.ToString & ".mp3", FileIO.FileSystem.GetName(items(1)))
+                    MsgBox("Following Error for file : " & items(1) & " IS " & ex.Message & ", please correct.  Continuing", MsgBoxStyle.Exclamation, "Write Error")
                 End Try
 
                 ' MP3s are finished here, so no command line is queued for them.
@@ -435,7 +437,7 @@ gotoJumpJump:
                     Dim ml() As String = Split(CStr(holdmeta(ix)), "|")
 
                     Dim fcheck As String
-                    fcheck = Mid(ml(1), ml(1).LastIndexOf(".") + 2, 3)
+                    fcheck = LCase(Mid(ml(1), ml(1).LastIndexOf(".") + 2, 3))
                     If fcheck = "mp3" Then
                         currentpic.ImageLocation = ""
 
@@ -490,10 +492,14 @@ gotoJumpJump:
 
                             End Try
 
-                            If ml(4) <> "" Then
+                            Try
+                                If ml(4) <> "" Then
 
-                                .Year = CType(ml(4), Short)
-                            End If
+                                    .Year = CType(ml(4), Short)
+                                End If
+                            Catch
+
+                            End Try
 
                         End With
 

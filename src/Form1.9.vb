@@ -37,8 +37,9 @@ Partial Public Class Form1
             Try
                 Try
                     Dim xxxx As Integer
-                    For xxxx = 0 To thumb_pic.Controls.Count - 1
-                        If AudioID = False Then thumb_pic.Controls.RemoveAt(xxxx)
+                    ' AutoCover's pass runs off the UI thread and leaves the big picture as it is.
+                    For xxxx = thumb_pic.Controls.Count - 1 To 0 Step -1
+                        If AudioID = False And AutoAudio = False Then thumb_pic.Controls.RemoveAt(xxxx)
                     Next
                 Catch
                 End Try
@@ -148,15 +149,15 @@ Partial Public Class Form1
                 ytr = 1
                 Dim gotgenre12 As String()
 
-                If InStr(M_Genre.Text, "-") > 0 Then
+                ' The genre of the field this look-up fills is split, as in the branches below.
+                If AudioID = False And AutoAudio = False Then
                     Metagenre2 = M_Genre.Text
                     gotgenre12 = Split(M_Genre.Text, "-")
-                End If
-
-                If InStr(AFI_GENRE.Text, "-") > 0 Then
+                ElseIf AutoAudio = False Then
                     Metagenre22 = AFI_GENRE.Text
                     gotgenre12 = Split(AFI_GENRE.Text, "-")
-
+                Else
+                    gotgenre12 = Split(Metagenre, "-")
                 End If
 
                 If gotgenre12.Length = 1 Then
@@ -191,24 +192,24 @@ Partial Public Class Form1
             End If
 
 
-            If InStr(M_Genre.Text, " ") > 0 Or InStr(AFI_GENRE.Text, " ") > 0 Or InStr(Metagenre, "-") > 0 Then
+            If InStr(M_Genre.Text, " ") > 0 Or InStr(AFI_GENRE.Text, " ") > 0 Or InStr(Metagenre, " ") > 0 Then
 
                 ytr = 1
                 Dim gotgenre12 As String()
 
-                If InStr(M_Genre.Text, " ") > 0 Then
+                If AudioID = False And AutoAudio = False Then
 
 
                     Metagenre2 = M_Genre.Text
 
                     gotgenre12 = Split(M_Genre.Text, " ")
-                End If
-
-                If InStr(AFI_GENRE.Text, " ") > 0 Then
+                ElseIf AutoAudio = False Then
 
 
                     Metagenre22 = AFI_GENRE.Text
                     gotgenre12 = Split(AFI_GENRE.Text, " ")
+                Else
+                    gotgenre12 = Split(Metagenre, " ")
                 End If
 
 
@@ -487,10 +488,10 @@ Partial Public Class Form1
 
             For hyt As Integer = 0 To ftpdir.Length - 1
                 If ftpdir(hyt).Contains(".txt") Then
+                    ' Only a version above the current one is offered, wherever it is listed.
                     If InStr(ftpdir(hyt), currver + ".txt") > 0 Then
-                        updateav = False
-
-                    Else
+                        'pass
+                    ElseIf Val(Mid(ftpdir(hyt).ToString(), 1, Len(ftpdir(hyt)) - 4)) > Val(currver) Then
                         updateout = Mid(ftpdir(hyt).ToString(), 1, Len(ftpdir(hyt)) - 4)
                         updateav = True
                     End If

@@ -56,7 +56,8 @@ Public Class AudioTests
         Dim art As List(Of String) = LookupTests.AutoCover(app, folder, "CoverOnlyToolStripMenuItem_Click").Cast(Of String)().ToList()
         Assert.Contains("http://userserve-ak.last.fm/serve/300x300/Band%205s%20-%20Song%20", art.First(Function(a) a.EndsWith("second.m4a")))
         Dim meta As List(Of String) = CType(app.Field("holdmeta"), System.Collections.ArrayList).Cast(Of String)().ToList()
-        Assert.Contains(meta, Function(m) m.StartsWith("MARK|" & Path.Combine(folder, "second.m4a") & "|Song ") AndAlso m.Contains("|Band 5s|"))
+        Assert.Contains(meta, Function(m) m.StartsWith("MARK|" & Path.Combine(folder, "second.m4a") & "|Song ") AndAlso m.Contains("|Band 5s|") AndAlso m.Contains("|Hip-Hop|"))
+        Assert.Equal(2, art.Count)
 
         app.Call("ToolStripMenuItem2_Click_1", Nothing, EventArgs.Empty)
         app.WaitFor(Function() Not CBool(app.Field("stopworking")))

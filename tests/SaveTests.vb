@@ -97,6 +97,43 @@ Public Class SaveTests
         Assert.Equal({"song.mp3"}, Directory.GetFiles(dir).Select(AddressOf Path.GetFileName))
     End Sub
 
+    <Fact>
+    Public Sub ReturningToAnMp3ShowsItsChosenCoverWithOneSaveBox()
+        Dim app As New Program()
+        Dim file As String = Song(Path.Combine(Folder("chosen"), "song.mp3"))
+        app.Call("Thumb_Click", New PictureBox With {.Name = file}, EventArgs.Empty)
+        DropCover(app, Cover(Folder("chosencover")))
+        app.Call("Thumb_Click", New PictureBox With {.Name = file}, EventArgs.Empty)
+        Assert.Equal(64, app.Form.thumb_pic.Image.Width)
+        Drop(app, Program.MakeMedia(Path.Combine(Folder("othercover"), "other.png"), "color=c=blue:s=32x32:d=0.04"))
+        Assert.IsType(Of CheckBox)(Assert.Single(app.Form.thumb_pic.Controls.Cast(Of Control)()))
+    End Sub
+
+    <Fact>
+    Public Sub AnUpperCaseMp3KeepsItsTagsAndTakesTheEditedOnes()
+        Dim app As New Program()
+        Dim file As String = Song(Path.Combine(Folder("upper"), "LOUD.MP3"))
+        app.Call("Thumb_Click", New PictureBox With {.Name = file}, EventArgs.Empty)
+        Assert.Equal("Song One", app.Form.M_Name.Text)
+        app.Form.M_Name.Text = "Loud Song"
+        app.Form.M_Year.Text = "Nineties"
+        app.Call("markmeta")
+        SaveAndWait(app)
+        Using tagged As TagLib.File = TagLib.File.Create(file)
+            Assert.Equal("Loud Song", tagged.Tag.Title)
+            Assert.Equal(2001UI, tagged.Tag.Year)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MarkingWithNoFileChosenAsksForOne()
+        Dim app As New Program()
+        app.Form.M_Name.Text = "Nothing chosen"
+        app.Call("markmeta")
+        Assert.Contains(app.Messages, Function(m) m.StartsWith("No file selected: Please select a file."))
+        Assert.Empty(CType(app.Field("holdmeta"), System.Collections.ArrayList))
+    End Sub
+
     Private Shared Function AtomTags(ByVal file As String) As String
         Using p As Process = Process.Start(New ProcessStartInfo("AtomicParsley", """" & file & """ -t") With {.UseShellExecute = False, .RedirectStandardOutput = True})
             Return p.StandardOutput.ReadToEnd()
