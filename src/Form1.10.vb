@@ -471,14 +471,15 @@ Partial Public Class Form1
                     cmd1.ExecuteNonQuery()
                     FilesFoundCounter += 1
                     Dim dblabel1 As New Label
-                    dblabel1.Text = FindLocation
+                    ' A label shows "&&" as "&".
+                    dblabel1.Text = Replace(FindLocation, "&", "&&")
                     ' From the worker thread the update goes through Invoke, with a throwaway
                     ' Label carrying only the text. On the UI thread the label is set directly.
                     If dirfilelist.InvokeRequired Then
                         Dim x As New UpdateDBLabel1(AddressOf updateDBlabel)
                         dirfilelist.Invoke(x, New Object() {(dblabel1)})
                     Else
-                        dirfilelist.Text = FindLocation
+                        dirfilelist.Text = Replace(FindLocation, "&", "&&")
                     End If
 
                     Dim dblabel2 As New Label

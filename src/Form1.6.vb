@@ -515,7 +515,7 @@ Partial Public Class Form1
         Catch
         End Try
 
-        If InStr(imagename, ".mp3") > 0 Or InStr(imagename, ".m4a") > 0 Then
+        If LCase(Path.GetExtension(imagename)) = ".mp3" Or LCase(Path.GetExtension(imagename)) = ".m4a" Then
 
             ' AudioID is reset before each AcoustID call.
             AudioID = False
