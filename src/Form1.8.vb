@@ -249,6 +249,7 @@ Partial Public Class Form1
                 'delete renamed temp file
                 Dim g As System.Guid = Guid.NewGuid
                 Dim sGuid As String = g.ToString()
+                Dim renamedoriginal As String = Mid(items(1), 1, items(1).LastIndexOf(IO.Path.DirectorySeparatorChar) + 1) & sGuid.ToString & ".mp3"
                 Try
 
                     ' The original is first renamed to a GUID name in the same folder, then
@@ -257,10 +258,10 @@ Partial Public Class Form1
                     ' its place, the original gets its name back and the error is shown.
                     FileIO.FileSystem.RenameFile(items(1), sGuid.ToString & ".mp3")
                     FileIO.FileSystem.CopyFile(temploc & FileIO.FileSystem.GetName(items(1)), items(1), True)
-                    FileIO.FileSystem.DeleteFile(Mid(items(1), 1, items(1).LastIndexOf(IO.Path.DirectorySeparatorChar) + 1) & sGuid.ToString & ".mp3", FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+                    FileIO.FileSystem.DeleteFile(renamedoriginal, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
 
                 Catch ex As Exception
-                    If Not FileIO.FileSystem.FileExists(items(1)) Then FileIO.FileSystem.RenameFile(Mid(items(1), 1, items(1).LastIndexOf(IO.Path.DirectorySeparatorChar) + 1) & sGuid.ToString & ".mp3", FileIO.FileSystem.GetName(items(1)))
+                    If Not FileIO.FileSystem.FileExists(items(1)) Then FileIO.FileSystem.RenameFile(renamedoriginal, FileIO.FileSystem.GetName(items(1)))
                     MsgBox("Following Error for file : " & items(1) & " IS " & ex.Message & ", please correct.  Continuing", MsgBoxStyle.Exclamation, "Write Error")
                 End Try
 

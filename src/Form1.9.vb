@@ -489,9 +489,7 @@ Partial Public Class Form1
             For hyt As Integer = 0 To ftpdir.Length - 1
                 If ftpdir(hyt).Contains(".txt") Then
                     ' Only a version above the current one is offered, wherever it is listed.
-                    If InStr(ftpdir(hyt), currver + ".txt") > 0 Then
-                        'pass
-                    ElseIf Val(Mid(ftpdir(hyt).ToString(), 1, Len(ftpdir(hyt)) - 4)) > Val(currver) Then
+                    If Val(Mid(ftpdir(hyt).ToString(), 1, Len(ftpdir(hyt)) - 4)) > Val(currver) Then
                         updateout = Mid(ftpdir(hyt).ToString(), 1, Len(ftpdir(hyt)) - 4)
                         updateav = True
                     End If
