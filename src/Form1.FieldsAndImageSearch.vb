@@ -1,5 +1,5 @@
 Imports System.IO
-Imports edtFTPnet
+Imports EnterpriseDT.Net.Ftp
 Imports System.Threading
 Imports System.ComponentModel
 

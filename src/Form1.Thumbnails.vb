@@ -1,7 +1,7 @@
 Imports System.Net
 Imports System.IO
 Imports System.Web
-Imports UltraID3Lib
+Imports HundredMilesSoftware.UltraID3Lib
 Imports System.Management
 Imports System.Threading
 Imports AvcoverartWebService
