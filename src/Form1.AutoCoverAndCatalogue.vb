@@ -387,9 +387,7 @@ Partial Public Class Form1
             DB_filecont.Sort()
 
             Try
-                Dim instring As String
-                instring = "Archivist"
-                ThreadPool.QueueUserWorkItem(AddressOf insert_into_files, instring) 'new thread
+                ThreadPool.QueueUserWorkItem(AddressOf insert_into_files, "Archivist") 'new thread
                 Thread.Sleep(50)
 
             Catch
@@ -432,14 +430,14 @@ Partial Public Class Form1
                     ' rated value: "(PG-13) A story" gives "PG-13". Only files with a video data
                     ' rate get one, cut to 10 characters.
                     myString = Split(GetMediaInfo(FindLocation, 24), ") ")
-                    Dim ryear As String
+                    Dim rated As String
                     If GetMediaInfo(FindLocation, 282) <> "" Then
-                        ryear = Replace(Trim(myString(0)), "(", "")
-                        If ryear <> "" Then
-                            ryear = Trim(Microsoft.VisualBasic.Left(ryear, 10))
+                        rated = Replace(Trim(myString(0)), "(", "")
+                        If rated <> "" Then
+                            rated = Trim(Microsoft.VisualBasic.Left(rated, 10))
                         End If
                     Else
-                        ryear = ""
+                        rated = ""
                     End If
                     Dim wh As String = GetMediaInfo(FindLocation, 285) & " x " & GetMediaInfo(FindLocation, 283)
                     Dim sSearchscript As String
@@ -457,7 +455,7 @@ Partial Public Class Form1
                     cmd1.Parameters.AddWithValue("@director", GetMediaInfo(FindLocation, 13) & "")
                     cmd1.Parameters.AddWithValue("@yearmade", GetMediaInfo(FindLocation, 15) & "")
                     cmd1.Parameters.AddWithValue("@genre", GetMediaInfo(FindLocation, 16) & "")
-                    cmd1.Parameters.AddWithValue("@rated", ryear & "")
+                    cmd1.Parameters.AddWithValue("@rated", rated & "")
                     cmd1.Parameters.AddWithValue("@mdata_name", GetMediaInfo(FindLocation, 21) & "")
                     cmd1.Parameters.AddWithValue("@mdata_description", GetMediaInfo(FindLocation, 24) & "")
                     cmd1.Parameters.AddWithValue("@runtime", GetMediaInfo(FindLocation, 27) & "")

@@ -66,11 +66,9 @@ Partial Public Class Form1
         Next
     End Sub
     Public Sub dodrop()
-        Dim poststatus As String
         Try
-            poststatus = "Archivist"
-            ' The status update runs on a pool thread; the caller then sleeps 50 ms.
-            ThreadPool.QueueUserWorkItem(New WaitCallback(AddressOf UpdateStatus), poststatus)
+            ' The list is filled on a pool thread; the caller then sleeps 50 ms.
+            ThreadPool.QueueUserWorkItem(New WaitCallback(AddressOf fill_convert_list), "Archivist")
             Thread.Sleep(50)
         Catch ex As Exception
         End Try
@@ -329,7 +327,7 @@ Partial Public Class Form1
         End Try
         Dim CMDSTR_AVCONVERT As String = String.Empty
         Dim FFMPEGPARM4 As String = String.Empty
-        Dim FFPEGPARM5 As String = String.Empty
+        Dim FFMPEGPARM5 As String = String.Empty
         If txtVideoW.Text.ToString <> "" And txtVideoH.Text.ToString <> "" Then
             ' Size is passed only when both width and height are filled.
             FFMPEGPARM4 = FFMPEGPARM4 & " -s " & txtVideoW.Text & "x" & txtVideoH.Text
@@ -341,7 +339,7 @@ Partial Public Class Form1
         If VideoStartT.Text.ToString <> "" Then
             ' -ss is placed before -i so it applies to the input; -t goes after it and is a
             ' duration, not an end time.
-            FFPEGPARM5 = " -ss " & VideoStartT.Text.ToString
+            FFMPEGPARM5 = " -ss " & VideoStartT.Text.ToString
         End If
         If VideoEndT.Text.ToString <> "" Then
             FFMPEGPARM4 = FFMPEGPARM4 & " -t " & VideoEndT.Text.ToString
@@ -349,7 +347,7 @@ Partial Public Class Form1
         ' In demo mode start and duration are forced to the first minute, replacing anything
         ' typed.
         If nag = True Then
-            FFPEGPARM5 = " -ss 00:00:00 "
+            FFMPEGPARM5 = " -ss 00:00:00 "
             FFMPEGPARM4 = FFMPEGPARM4 & " -t 00:01:00 "
         End If
         Select Case formatval
@@ -361,7 +359,7 @@ Partial Public Class Form1
         End If
         ' The command reads: [start] -i "source\name.ext" -y -qscale 1 [size, limit, duration,
         ' switches] "dest\name.format". -y overwrites an existing output without asking.
-        CMDSTR_AVCONVERT = FFPEGPARM5 & " -i " & Chr(34) & readsource & "\" & readName & readtype & Chr(34) & " -y -qscale 1 " & FFMPEGPARM4 & " " & Chr(34) & readpath & "\" & readName & "." & formatval & Chr(34)
+        CMDSTR_AVCONVERT = FFMPEGPARM5 & " -i " & Chr(34) & readsource & "\" & readName & readtype & Chr(34) & " -y -qscale 1 " & FFMPEGPARM4 & " " & Chr(34) & readpath & "\" & readName & "." & formatval & Chr(34)
         Try
             Dim ConsoleEXE As String = String.Empty
             ConsoleEXE = "ffmpeg.exe"

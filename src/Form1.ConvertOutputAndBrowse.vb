@@ -388,10 +388,8 @@ Partial Public Class Form1
         holdmeta.Clear()
         FL.Controls.Clear()
         FL.Padding = New Padding(10, 0, 0, 0)
-        Dim archivist As String
         Try
-            archivist = "Archivist"
-            ThreadPool.QueueUserWorkItem(New WaitCallback(AddressOf ArtMetaArchivistSub), archivist)
+            ThreadPool.QueueUserWorkItem(New WaitCallback(AddressOf ArtMetaArchivistSub), "Archivist")
             ' The method returns after a 50 ms pause without waiting for the queued work to
             ' finish.
             Thread.Sleep(50)

@@ -56,8 +56,8 @@ Partial Public Class Form1
 
         ' LastIndexOf is 0-based and Mid is 1-based, so +2 starts just after the dot. "a.mp3"
         ' gives index 1, start 3, "mp3"; "MP3" is taken in lower case.
-        Dim meee As String = LCase(Mid(MEDIAselectname, MEDIAselectname.LastIndexOf(".") + 2, 3))
-        If meee = "mp3" Then
+        Dim filetype As String = LCase(Mid(MEDIAselectname, MEDIAselectname.LastIndexOf(".") + 2, 3))
+        If filetype = "mp3" Then
             clearfields()
             ' A failed read is ignored, and the properties below are still read from Musicinfo.
             Try
@@ -349,7 +349,6 @@ Partial Public Class Form1
         If lock = False Then Exit Sub
 
 
-        Dim hold12345 As String = String.Empty
 
         Dim downloadstring As String = wb1.DocumentText
 
@@ -549,11 +548,11 @@ Partial Public Class Form1
                             addborder.Remove(o)
                             Dim clearrect As Rectangle
                             Dim markedpic As PictureBox = CType(FL.Controls(o), PictureBox)
-                            clearrect = CType(FL.Controls(o), PictureBox).ClientRectangle
+                            clearrect = markedpic.ClientRectangle
                             clearrect.Inflate(0, 0)
                             ' Painting via CreateGraphics does not persist, so the next repaint of
                             ' the box erases this border.
-                            ControlPaint.DrawBorder(CType(FL.Controls(o), PictureBox).CreateGraphics(), clearrect, Color.White, ButtonBorderStyle.Solid)
+                            ControlPaint.DrawBorder(markedpic.CreateGraphics(), clearrect, Color.White, ButtonBorderStyle.Solid)
                         Catch
                         End Try
                         Exit For

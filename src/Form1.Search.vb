@@ -227,8 +227,7 @@ Partial Public Class Form1
         FL.Padding = New Padding(10, 0, 0, 0)
 
         Try
-            Dim x As String = "Archivist"
-            ThreadPool.QueueUserWorkItem(AddressOf Appendthumb_load, x)
+            ThreadPool.QueueUserWorkItem(AddressOf Appendthumb_load, "Archivist")
             Thread.Sleep(50)
         Catch ex As Exception
 
@@ -382,8 +381,7 @@ Partial Public Class Form1
             ' The query runs on a pool thread, which is handed the query built here. Every change
             ' builds SQLBUILD anew, so a search whose own query it no longer holds has been
             ' replaced by a newer one.
-            Dim x As String = SQLBUILD
-            ThreadPool.QueueUserWorkItem(AddressOf DBListFound, x)
+            ThreadPool.QueueUserWorkItem(AddressOf DBListFound, SQLBUILD)
             Thread.Sleep(50)
         Catch ex As Exception
 

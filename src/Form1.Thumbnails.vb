@@ -22,11 +22,11 @@ Partial Public Class Form1
                 FLList.AddRange(IO.Directory.GetFiles(dirthm))
 
                 dirArr = Directory.GetDirectories(dirthm)
-                Dim qw As String
+                Dim subfolder As String
                 ' A subfolder that can't be listed is skipped.
-                For Each qw In dirArr
+                For Each subfolder In dirArr
                     Try
-                        FLList.AddRange(IO.Directory.GetFiles(qw))
+                        FLList.AddRange(IO.Directory.GetFiles(subfolder))
                     Catch
                     End Try
                 Next
@@ -85,8 +85,8 @@ Partial Public Class Form1
 
             Dim counter As Integer = 0
 
-            Dim letspl As String = String.Empty
-            Dim detectdash As String = String.Empty
+            Dim firstletter As String = String.Empty
+            Dim lastletter As String = String.Empty
 
             Dim mitype As String
 
@@ -105,39 +105,39 @@ Partial Public Class Form1
                         mitype = ".m4p" Then
 
                         Dim pic As New PictureBox
-                        Dim Labell As New Label
+                        Dim heading As New Label
                         Dim slabel As New Font("Sans Serif", 16, FontStyle.Italic)
-                        Labell.Font = slabel
-                        Labell.ForeColor = Color.Black
-                        Labell.AutoSize = True
+                        heading.Font = slabel
+                        heading.ForeColor = Color.Black
+                        heading.AutoSize = True
 
-                        letspl = a1
-                        letspl = System.IO.Path.GetFileName(letspl)
-                        letspl = letspl.ToString.Substring(0, 1).ToUpper
+                        firstletter = a1
+                        firstletter = System.IO.Path.GetFileName(firstletter)
+                        firstletter = firstletter.ToString.Substring(0, 1).ToUpper
 
-                        If detectdash <> letspl Then
-                            Labell.Text = "- " & letspl.ToUpper & " -"
+                        If lastletter <> firstletter Then
+                            heading.Text = "- " & firstletter.ToUpper & " -"
 
                             ' This routine may run off the UI thread, so controls are added
                             ' through Invoke when required.
                             If FL.InvokeRequired Then
                                 Dim d As New UpdateLabelDelegate(AddressOf Updatelabel)
-                                FL.Invoke(d, New Object() {Labell})
+                                FL.Invoke(d, New Object() {heading})
                             Else
-                                FL.Controls.Add(Labell)
+                                FL.Controls.Add(heading)
 
                             End If
 
-                            detectdash = letspl
+                            lastletter = firstletter
 
                         End If
 
 
-                        Dim fiv As ShellFile = ShellFile.FromFilePath(a1)
+                        Dim HoldFI As ShellFile = ShellFile.FromFilePath(a1)
                         Try
                             Dim fNamethm As String = Path.GetFileName(a1)
                             pic.SizeMode = PictureBoxSizeMode.AutoSize
-                            pic.Image = DrawReflection(fiv.Thumbnail.MediumBitmap, Color.White)
+                            pic.Image = DrawReflection(HoldFI.Thumbnail.MediumBitmap, Color.White)
                             ' The full path is stored in Name because double-click, click and list
                             ' modes 3 and 4 all read it back from here.
                             pic.Name = a1
@@ -198,7 +198,7 @@ Partial Public Class Form1
                         Finally
                             ' The shell file is released only after its bitmap has been drawn into
                             ' the thumbnail.
-                            If Not (fiv Is Nothing) Then DirectCast(fiv, IDisposable).Dispose()
+                            If HoldFI IsNot Nothing Then HoldFI.Dispose()
                         End Try
 
                         ' Pause is checked only after a thumbnail has been added, and is reset
@@ -329,7 +329,7 @@ Partial Public Class Form1
                         End Try
 
                     Finally
-                        If Not (HoldFI Is Nothing) Then DirectCast(HoldFI, IDisposable).Dispose()
+                        If HoldFI IsNot Nothing Then HoldFI.Dispose()
                     End Try
                 Catch
                 End Try
@@ -390,7 +390,7 @@ Partial Public Class Form1
                                 thumb_pic.Image = HoldFI.Thumbnail.ExtraLargeBitmap
                                 thumb_pic.SizeMode = PictureBoxSizeMode.Zoom
                             Finally
-                                If Not (HoldFI Is Nothing) Then DirectCast(HoldFI, IDisposable).Dispose()
+                                If HoldFI IsNot Nothing Then HoldFI.Dispose()
                             End Try
                         Catch
                         End Try
@@ -448,8 +448,7 @@ Partial Public Class Form1
             foundmov.Controls.Clear()
             Try
 
-                Dim w As String = "Archivist"
-                ThreadPool.QueueUserWorkItem(AddressOf f, w)
+                ThreadPool.QueueUserWorkItem(AddressOf lookup_online, "Archivist")
                 System.Threading.Thread.Sleep(50)
 
             Catch

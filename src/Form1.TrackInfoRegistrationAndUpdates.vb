@@ -36,10 +36,10 @@ Partial Public Class Form1
 
             Try
                 Try
-                    Dim xxxx As Integer
+                    Dim ctlindex As Integer
                     ' AutoCover's pass runs off the UI thread and leaves the big picture as it is.
-                    For xxxx = thumb_pic.Controls.Count - 1 To 0 Step -1
-                        If AudioID = False And AutoAudio = False Then thumb_pic.Controls.RemoveAt(xxxx)
+                    For ctlindex = thumb_pic.Controls.Count - 1 To 0 Step -1
+                        If AudioID = False And AutoAudio = False Then thumb_pic.Controls.RemoveAt(ctlindex)
                     Next
                 Catch
                 End Try
@@ -143,10 +143,10 @@ Partial Public Class Form1
             Else
                 Metagenre = Replace(gotgenre11(0), "<name>", "").Trim()
             End If
-            Dim ytr As Integer = 0
+            Dim genresplit As Integer = 0
             If InStr(M_Genre.Text, "-") > 0 Or InStr(AFI_GENRE.Text, "-") > 0 Or InStr(Metagenre, "-") > 0 Then
 
-                ytr = 1
+                genresplit = 1
                 Dim gotgenre12 As String()
 
                 ' The genre of the field this look-up fills is split, as in the branches below.
@@ -194,7 +194,7 @@ Partial Public Class Form1
 
             If InStr(M_Genre.Text, " ") > 0 Or InStr(AFI_GENRE.Text, " ") > 0 Or InStr(Metagenre, " ") > 0 Then
 
-                ytr = 1
+                genresplit = 1
                 Dim gotgenre12 As String()
 
                 If AudioID = False And AutoAudio = False Then
@@ -242,7 +242,7 @@ Partial Public Class Form1
 
 
             End If
-            If ytr = 0 Then
+            If genresplit = 0 Then
 
                 If AudioID = False And AutoAudio = False Then
                     M_Genre.Text = Mid(M_Genre.Text, 1, 1).ToUpper & Mid(M_Genre.Text, 2, Len(M_Genre.Text)).ToLower
@@ -354,9 +354,7 @@ Partial Public Class Form1
         Try
             artwork.Controls.Clear()
 
-            Dim AA As String
-            AA = "Archivist"
-            System.Threading.ThreadPool.QueueUserWorkItem(New System.Threading.WaitCallback(AddressOf ThreadProc), AA)
+            System.Threading.ThreadPool.QueueUserWorkItem(New System.Threading.WaitCallback(AddressOf show_found_images), "Archivist")
 
             System.Threading.Thread.Sleep(50)
 
@@ -486,11 +484,11 @@ Partial Public Class Form1
             Dim updateout As String = String.Empty
 
 
-            For hyt As Integer = 0 To ftpdir.Length - 1
-                If ftpdir(hyt).Contains(".txt") Then
+            For i As Integer = 0 To ftpdir.Length - 1
+                If ftpdir(i).Contains(".txt") Then
                     ' Only a version above the current one is offered, wherever it is listed.
-                    If Val(Mid(ftpdir(hyt).ToString(), 1, Len(ftpdir(hyt)) - 4)) > Val(currver) Then
-                        updateout = Mid(ftpdir(hyt).ToString(), 1, Len(ftpdir(hyt)) - 4)
+                    If Val(Mid(ftpdir(i).ToString(), 1, Len(ftpdir(i)) - 4)) > Val(currver) Then
+                        updateout = Mid(ftpdir(i).ToString(), 1, Len(ftpdir(i)) - 4)
                         updateav = True
                     End If
 

@@ -24,7 +24,7 @@ Partial Public Class Form1
     End Sub
 
     ' Convert list fill (dodrop).
-    Private Sub UpdateStatus(ByVal state As Object)
+    Private Sub fill_convert_list(ByVal state As Object)
         droporgfiles()
     End Sub
 
@@ -44,13 +44,13 @@ Partial Public Class Form1
     End Sub
 
     ' The found images in holdarray are shown again in artwork, counted afresh against the demo limit.
-    Private Sub ThreadProc(ByVal state As Object)
+    Private Sub show_found_images(ByVal state As Object)
         artcount = 0
         BackgroundWorker4_DoWork(Me, Nothing)
     End Sub
 
     ' The online look-up of LookupName for the clicked media file.
-    Private Sub f(ByVal state As Object)
+    Private Sub lookup_online(ByVal state As Object)
         GetAppleJSON()
     End Sub
 #End Region
@@ -251,7 +251,7 @@ Partial Public Class Form1
     Private Sub namelookup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles namelookup.Click
         foundmov.Controls.Clear()
         Try
-            ThreadPool.QueueUserWorkItem(AddressOf f, "Archivist")
+            ThreadPool.QueueUserWorkItem(AddressOf lookup_online, "Archivist")
             Thread.Sleep(50)
         Catch
         End Try

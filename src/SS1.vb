@@ -17,14 +17,14 @@ Public NotInheritable Class SS1
         ' If the OWL2 key is missing, regkey is Nothing and the Catch applies Default.skf without
         ' writing the registry.
         Try
-            Dim Registo As String = String.Empty
+            Dim SkinString As String = String.Empty
             Dim regkey As Microsoft.Win32.RegistryKey
             regkey = Registry.CurrentUser.OpenSubKey("SOFTWARE\\OWL2", False)
-            Registo = CType(regkey.GetValue("SkinInfo"), String)
+            SkinString = CType(regkey.GetValue("SkinInfo"), String)
             regkey.Close()
             ' A missing SkinInfo value comes back as Nothing, which VB compares equal to "", so
             ' absent and empty both take the default path.
-            If Registo = "" Then
+            If SkinString = "" Then
                 Skinob.LoadSkinFromFile(appstart & "\Skin\Default.skf")
                 Skinob.ApplySkin()
                 Dim regkeyt As Microsoft.Win32.RegistryKey
@@ -34,7 +34,7 @@ Public NotInheritable Class SS1
                 regkeyt.SetValue("Trial", "OFF")
                 regkeyt.Close()
             Else
-                Skinob.LoadSkinFromFile(appstart & "\Skin\" & Registo)
+                Skinob.LoadSkinFromFile(appstart & "\Skin\" & SkinString)
                 Skinob.ApplySkin()
             End If
 
