@@ -123,13 +123,13 @@ Partial Public Class Form1
         ' digits. 23456789 (8 characters) gives "23 MB" and 123456 gives "123 KB". Any other length
         ' returns "", including values whose text is lengthened by a decimal part.
         Select Case sizeint.Length
-            Case (6) : sizestring = Microsoft.VisualBasic.Left(CType(size, String), 3) + " KB"
-            Case (7) : sizestring = Microsoft.VisualBasic.Left(CType(size, String), 1) + " MB"
-            Case (8) : sizestring = Microsoft.VisualBasic.Left(CType(size, String), 2) + " MB"
-            Case (9) : sizestring = Microsoft.VisualBasic.Left(CType(size, String), 3) + " MB"
-            Case (10) : sizestring = Microsoft.VisualBasic.Left(CType(size, String), 1) + " GB"
-            Case (11) : sizestring = Microsoft.VisualBasic.Left(CType(size, String), 2) + " GB"
-            Case (12) : sizestring = Microsoft.VisualBasic.Left(CType(size, String), 3) + " GB"
+            Case (6) : sizestring = Microsoft.VisualBasic.Left(sizeint, 3) + " KB"
+            Case (7) : sizestring = Microsoft.VisualBasic.Left(sizeint, 1) + " MB"
+            Case (8) : sizestring = Microsoft.VisualBasic.Left(sizeint, 2) + " MB"
+            Case (9) : sizestring = Microsoft.VisualBasic.Left(sizeint, 3) + " MB"
+            Case (10) : sizestring = Microsoft.VisualBasic.Left(sizeint, 1) + " GB"
+            Case (11) : sizestring = Microsoft.VisualBasic.Left(sizeint, 2) + " GB"
+            Case (12) : sizestring = Microsoft.VisualBasic.Left(sizeint, 3) + " GB"
         End Select
         Return sizestring
     End Function
@@ -212,11 +212,11 @@ Partial Public Class Form1
                     AA_Name = ""
                     AA_AlbumArtist = ""
                 Else
-                    Me.Name = selectname.ToString
+                    Me.Name = selectname
                     Me.Name = System.IO.Path.GetFileName(Me.Name)
                     ' A file name without "." throws here. This line and the first request below
                     ' are outside the Try, so such an error or a failed request ends the loop.
-                    Me.Name = Me.Name.ToString.Substring(0, Me.Name.ToString.LastIndexOf("."))
+                    Me.Name = Me.Name.Substring(0, Me.Name.LastIndexOf("."))
 
 
                     ''''IMDB COVERS

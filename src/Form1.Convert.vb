@@ -15,7 +15,7 @@ Partial Public Class Form1
             If Me.DropMediaLV.Items(x).Selected = True Then
                 ' Path is folder, "\", title, then extension, which already holds its dot:
                 ' "C:\clips" + "\" + "intro" + ".mp4".
-                selectedfile = Me.DropMediaLV.Items(x).SubItems(1).Text() & "\" & Me.DropMediaLV.Items(x).SubItems(0).Text() & Me.DropMediaLV.Items(x).SubItems(3).Text()
+                selectedfile = Me.DropMediaLV.Items(x).SubItems(1).Text & "\" & Me.DropMediaLV.Items(x).SubItems(0).Text & Me.DropMediaLV.Items(x).SubItems(3).Text
                 txtVideoW.Text = GetMediaInfo(selectedfile, 285)
                 txtVideoH.Text = GetMediaInfo(selectedfile, 283)
                 ' Val returns 0 for empty or non-numeric text, so a file without a width leaves
@@ -54,7 +54,7 @@ Partial Public Class Form1
         Dim selectedfile As String
         For x As Integer = 0 To Me.DropMediaLV.Items.Count - 1
             If Me.DropMediaLV.Items(x).Selected = True Then
-                selectedfile = Me.DropMediaLV.Items(x).SubItems(1).Text() & "\" & Me.DropMediaLV.Items(x).SubItems(0).Text() & Me.DropMediaLV.Items(x).SubItems(3).Text()
+                selectedfile = Me.DropMediaLV.Items(x).SubItems(1).Text & "\" & Me.DropMediaLV.Items(x).SubItems(0).Text & Me.DropMediaLV.Items(x).SubItems(3).Text
                 Try
                     ' Shell does not wait, so the player runs beside the form; a failed start is
                     ' ignored.
@@ -125,7 +125,7 @@ Partial Public Class Form1
                 rootpath = FileIO.FileSystem.GetFileInfo(selectedfile).DirectoryName
                 cbtitle = Path.GetFileName(selectedfile)
                 ' Cuts at the last dot, so "a.b.mp4" becomes "a.b".
-                cbtitle = cbtitle.ToString.Substring(0, cbtitle.ToString.LastIndexOf("."))
+                cbtitle = cbtitle.Substring(0, cbtitle.LastIndexOf("."))
                 cbsize = GetMediaInfo(selectedfile, 1)
 
                 cbresolution = GetMediaInfo(selectedfile, 27)
@@ -328,21 +328,21 @@ Partial Public Class Form1
         Dim CMDSTR_AVCONVERT As String = String.Empty
         Dim FFMPEGPARM4 As String = String.Empty
         Dim FFMPEGPARM5 As String = String.Empty
-        If txtVideoW.Text.ToString <> "" And txtVideoH.Text.ToString <> "" Then
+        If txtVideoW.Text <> "" And txtVideoH.Text <> "" Then
             ' Size is passed only when both width and height are filled.
             FFMPEGPARM4 = FFMPEGPARM4 & " -s " & txtVideoW.Text & "x" & txtVideoH.Text
         End If
-        If MediaMaxOut.Text.ToString <> "" Then
+        If MediaMaxOut.Text <> "" Then
             ' The limit box is in megabytes: 25 becomes -fs 25000000 bytes.
             FFMPEGPARM4 = FFMPEGPARM4 & " -fs " & Val(MediaMaxOut.Text) * 1000000
         End If
-        If VideoStartT.Text.ToString <> "" Then
+        If VideoStartT.Text <> "" Then
             ' -ss is placed before -i so it applies to the input; -t goes after it and is a
             ' duration, not an end time.
-            FFMPEGPARM5 = " -ss " & VideoStartT.Text.ToString
+            FFMPEGPARM5 = " -ss " & VideoStartT.Text
         End If
-        If VideoEndT.Text.ToString <> "" Then
-            FFMPEGPARM4 = FFMPEGPARM4 & " -t " & VideoEndT.Text.ToString
+        If VideoEndT.Text <> "" Then
+            FFMPEGPARM4 = FFMPEGPARM4 & " -t " & VideoEndT.Text
         End If
         ' In demo mode start and duration are forced to the first minute, replacing anything
         ' typed.

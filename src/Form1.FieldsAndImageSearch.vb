@@ -325,7 +325,7 @@ Partial Public Class Form1
             If name = "" Then
                 name = selectname
                 name = Path.GetFileName(name)
-                name = name.ToString.Substring(0, name.ToString.LastIndexOf(".")) & end1
+                name = name.Substring(0, name.LastIndexOf(".")) & end1
             Else
                 name = name & end1
 

@@ -77,7 +77,7 @@ Partial Public Class Form1
 
             ' The field order here must match the bulk record below, because both records are
             ' built the same way from "|"-separated positions.
-            holdmeta.Add("MARK|" + selectname.ToString + "|" & M_Name.Text & "|" & M_Artist.Text & "|" & M_Year.Text & "|" & M_Album_Artist.Text & "|" &
+            holdmeta.Add("MARK|" + selectname + "|" & M_Name.Text & "|" & M_Artist.Text & "|" & M_Year.Text & "|" & M_Album_Artist.Text & "|" &
                          M_Track1.Text & "|" & M_Album.Text & "|" & M_Disk1.Text & "|" & M_Grouping.Text & "|" & M_BPM.Text & "|" &
                          M_Composer.Text & "|" & M_Comments.Text & "|" & M_Genre.Text & "|" &
                          M_Show.Text & "|" & M_SeasonNum.Text & "|" & M_EpisodeID.Text & "|" & M_EpisodeNum.Text & "|" & M_Description.Text)

@@ -580,12 +580,12 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub FlowQuick2_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles GRPQuick.MouseEnter
+    Private Sub GRPQuick_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles GRPQuick.MouseEnter
         Me.GRPQuick.Size = New Size(491, 235)
         FlowQuick.Size = New Size(479, 210)
     End Sub
 
-    Private Sub FlowQuick4_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles GRPQuick.MouseLeave, GroupBox3.MouseEnter, GroupBox4.MouseEnter, GroupBox5.MouseEnter, GroupBox7.MouseEnter, FoundMediaTN.MouseEnter
+    Private Sub GRPQuick_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles GRPQuick.MouseLeave, GroupBox3.MouseEnter, GroupBox4.MouseEnter, GroupBox5.MouseEnter, GroupBox7.MouseEnter, FoundMediaTN.MouseEnter
 
         ' These are the collapsed sizes of the quick-view strip.
         Me.GRPQuick.Size = New Size(491, 94)

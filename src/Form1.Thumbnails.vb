@@ -113,7 +113,7 @@ Partial Public Class Form1
 
                         firstletter = a1
                         firstletter = System.IO.Path.GetFileName(firstletter)
-                        firstletter = firstletter.ToString.Substring(0, 1).ToUpper
+                        firstletter = firstletter.Substring(0, 1).ToUpper
 
                         If lastletter <> firstletter Then
                             heading.Text = "- " & firstletter.ToUpper & " -"
@@ -443,7 +443,7 @@ Partial Public Class Form1
             LookupName = IO.Path.GetFileName(selectname)
             ' Strips the last extension only, for example "Movie.Part1.mp4" gives "Movie.Part1".
             ' Only files with a listed extension get this click handler, so a dot is present.
-            LookupName = LookupName.ToString.Substring(0, LookupName.ToString.LastIndexOf("."))
+            LookupName = LookupName.Substring(0, LookupName.LastIndexOf("."))
 
             foundmov.Controls.Clear()
             Try

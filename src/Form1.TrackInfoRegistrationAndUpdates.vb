@@ -338,7 +338,7 @@ Partial Public Class Form1
         End Try
 
         If AutoAudio = True Then
-            holdmeta.Add("MARK|" + selectname.ToString() + "|" + AA_Name + "||" + Metayear + "|" + AA_AlbumArtist + "|" + Metatrack + "|" + Metalbum + "|||||" + Metacom + "|" + Metagenre + "|||||")
+            holdmeta.Add("MARK|" + selectname + "|" + AA_Name + "||" + Metayear + "|" + AA_AlbumArtist + "|" + Metatrack + "|" + Metalbum + "|||||" + Metacom + "|" + Metagenre + "|||||")
 
         End If
         Return Nothing

@@ -168,7 +168,7 @@ Partial Public Class Form1
         If JSONText(best, "contentAdvisoryRating") <> "" Then comments = "(" & JSONText(best, "contentAdvisoryRating") & ") " & comments
 
         If covermetadata Then
-            holdmeta.Add("MARK|" + selectname.ToString() + "|" & name & "|" & director & "|" & year & "||||||||" & comments & "|" & genre & "|||||" & description)
+            holdmeta.Add("MARK|" + selectname + "|" & name & "|" & director & "|" & year & "||||||||" & comments & "|" & genre & "|||||" & description)
             Exit Sub
         End If
 
