@@ -177,30 +177,30 @@ Partial Public Class Form1
                     If holdmeta(i2).contains("MARK|" & items(1)) Then
                         wmetadata.Text = "Yes"
 
-                        Dim menta() As String = Split(CStr(holdmeta(i2)), "|")
+                        Dim metfields() As String = Split(CStr(holdmeta(i2)), "|")
 
                         With Musicinfo.ID3v23Tag
                             .WriteFlag = True
 
-                            .Album = UltraID3.GetCustomEncodedText(menta(7).Trim, Encoding.GetEncoding(1257), Encoding.GetEncoding(28591))
-                            .Artist = menta(3).Trim
-                            .Comments = menta(12).Trim
-                            .Genre = menta(13).Trim
-                            .Title = menta(2).Trim
+                            .Album = UltraID3.GetCustomEncodedText(metfields(7).Trim, Encoding.GetEncoding(1257), Encoding.GetEncoding(28591))
+                            .Artist = metfields(3).Trim
+                            .Comments = metfields(12).Trim
+                            .Genre = metfields(13).Trim
+                            .Title = metfields(2).Trim
 
                             Try
 
-                                If menta(6) <> "" Then
+                                If metfields(6) <> "" Then
 
-                                    If InStr(menta(6), "of") > 0 Then
-                                        Dim imenta6() As String = Split(menta(6), "of")
+                                    If InStr(metfields(6), "of") > 0 Then
+                                        Dim trackparts() As String = Split(metfields(6), "of")
                                         ' A value like "3of12" sets TrackNum 3 and TrackCount 12.
                                         ' A failed conversion is swallowed, and any field not yet
                                         ' set keeps its old value.
-                                        .TrackNum = CType(imenta6(0), Short)
-                                        .TrackCount = CType(imenta6(1), Short)
+                                        .TrackNum = CType(trackparts(0), Short)
+                                        .TrackCount = CType(trackparts(1), Short)
                                     Else
-                                        .TrackNum = CType(menta(6), Short)
+                                        .TrackNum = CType(metfields(6), Short)
                                     End If
                                 End If
                             Catch
@@ -208,9 +208,9 @@ Partial Public Class Form1
                             End Try
 
                             Try
-                                If menta(4) <> "" Then
+                                If metfields(4) <> "" Then
 
-                                    .Year = CType(menta(4), Short)
+                                    .Year = CType(metfields(4), Short)
                                 End If
                             Catch
 
@@ -282,35 +282,35 @@ Partial Public Class Form1
 
                 If holdmeta(i_marker).contains("MARK|" & items(1)) Then
 
-                    Dim menta() As String = Split(CStr(holdmeta(i_marker)), "|")
+                    Dim metfields() As String = Split(CStr(holdmeta(i_marker)), "|")
 
-                    If menta(2) <> "" Then
-                        writescString = writescString & " --title " & QuoteArgument(menta(2).Trim)
+                    If metfields(2) <> "" Then
+                        writescString = writescString & " --title " & QuoteArgument(metfields(2).Trim)
                     End If
 
-                    If menta(3) <> "" Then
-                        writescString = writescString & " --artist " & QuoteArgument(menta(3).Trim)
+                    If metfields(3) <> "" Then
+                        writescString = writescString & " --artist " & QuoteArgument(metfields(3).Trim)
                     End If
 
-                    If menta(4) <> "" Then
-                        writescString = writescString & " --year " & QuoteArgument(menta(4).Trim)
-                    End If
-
-
-                    If menta(5) <> "" Then
-                        writescString = writescString & " --albumArtist " & QuoteArgument(menta(5).Trim)
+                    If metfields(4) <> "" Then
+                        writescString = writescString & " --year " & QuoteArgument(metfields(4).Trim)
                     End If
 
 
-                    If menta(6) <> "" Then
+                    If metfields(5) <> "" Then
+                        writescString = writescString & " --albumArtist " & QuoteArgument(metfields(5).Trim)
+                    End If
+
+
+                    If metfields(6) <> "" Then
                         Try
-                            If InStr(menta(6), "of") > 0 Then
-                                Dim imenta6() As String = Split(menta(6), "of")
+                            If InStr(metfields(6), "of") > 0 Then
+                                Dim trackparts() As String = Split(metfields(6), "of")
                                 ' Converts "3 of 12" to "3/12".
-                                writescString = writescString & " --tracknum " & QuoteArgument(imenta6(0).Trim & "/" & imenta6(1).Trim)
+                                writescString = writescString & " --tracknum " & QuoteArgument(trackparts(0).Trim & "/" & trackparts(1).Trim)
 
                             Else
-                                writescString = writescString & " --tracknum " & QuoteArgument(menta(6).Trim)
+                                writescString = writescString & " --tracknum " & QuoteArgument(metfields(6).Trim)
                             End If
 
                         Catch
@@ -320,20 +320,20 @@ Partial Public Class Form1
                     End If
 
 
-                    If menta(7) <> "" Then
-                        writescString = writescString & " --album " & QuoteArgument(menta(7).Trim)
+                    If metfields(7) <> "" Then
+                        writescString = writescString & " --album " & QuoteArgument(metfields(7).Trim)
                     End If
 
 
-                    If menta(8) <> "" Then
+                    If metfields(8) <> "" Then
                         Try
 
-                            If InStr(menta(8), "of") > 0 Then
-                                Dim imenta8() As String = Split(menta(8), "of")
-                                writescString = writescString & " --disk " & QuoteArgument(imenta8(0).Trim & "/" & imenta8(1).Trim)
+                            If InStr(metfields(8), "of") > 0 Then
+                                Dim diskparts() As String = Split(metfields(8), "of")
+                                writescString = writescString & " --disk " & QuoteArgument(diskparts(0).Trim & "/" & diskparts(1).Trim)
 
                             Else
-                                writescString = writescString & " --disk " & QuoteArgument(menta(8).Trim)
+                                writescString = writescString & " --disk " & QuoteArgument(metfields(8).Trim)
 
                             End If
 
@@ -344,47 +344,47 @@ Partial Public Class Form1
                     End If
 
 
-                    If menta(9) <> "" Then
-                        writescString = writescString & " --grouping " & QuoteArgument(menta(9))
+                    If metfields(9) <> "" Then
+                        writescString = writescString & " --grouping " & QuoteArgument(metfields(9))
                     End If
-                    If menta(10) <> "" Then
-                        writescString = writescString & " --bpm " & QuoteArgument(menta(10))
-                    End If
-
-                    If menta(11) <> "" Then
-                        writescString = writescString & " --composer " & QuoteArgument(menta(11))
+                    If metfields(10) <> "" Then
+                        writescString = writescString & " --bpm " & QuoteArgument(metfields(10))
                     End If
 
-
-                    If menta(12) <> "" Then
-                        writescString = writescString & " --comment " & QuoteArgument(menta(12))
+                    If metfields(11) <> "" Then
+                        writescString = writescString & " --composer " & QuoteArgument(metfields(11))
                     End If
 
 
-                    If menta(13) <> "" Then
-                        writescString = writescString & " --genre " & QuoteArgument(menta(13))
-                    End If
-
-                    If menta(14) <> "" Then
-                        writescString = writescString & " --TVShowName " & QuoteArgument(menta(14))
-                    End If
-
-                    If menta(15) <> "" Then
-                        writescString = writescString & " --TVSeasonNum " & QuoteArgument(menta(15))
+                    If metfields(12) <> "" Then
+                        writescString = writescString & " --comment " & QuoteArgument(metfields(12))
                     End If
 
 
-                    If menta(16) <> "" Then
-                        writescString = writescString & " --TVEpisode " & QuoteArgument(menta(16))
+                    If metfields(13) <> "" Then
+                        writescString = writescString & " --genre " & QuoteArgument(metfields(13))
                     End If
 
-                    If menta(17) <> "" Then
-                        writescString = writescString & " --TVEpisodeNum " & QuoteArgument(menta(17))
+                    If metfields(14) <> "" Then
+                        writescString = writescString & " --TVShowName " & QuoteArgument(metfields(14))
                     End If
 
-                    If menta(18) <> "" Then
+                    If metfields(15) <> "" Then
+                        writescString = writescString & " --TVSeasonNum " & QuoteArgument(metfields(15))
+                    End If
 
-                        writescString = writescString & " --description " & QuoteArgument(menta(18))
+
+                    If metfields(16) <> "" Then
+                        writescString = writescString & " --TVEpisode " & QuoteArgument(metfields(16))
+                    End If
+
+                    If metfields(17) <> "" Then
+                        writescString = writescString & " --TVEpisodeNum " & QuoteArgument(metfields(17))
+                    End If
+
+                    If metfields(18) <> "" Then
+
+                        writescString = writescString & " --description " & QuoteArgument(metfields(18))
                     End If
 
                     ' Removed so the second pass only sees files that had no artwork entry.
@@ -435,14 +435,14 @@ gotoJumpJump:
 
                     End If
 
-                    Dim ml() As String = Split(CStr(holdmeta(ix)), "|")
+                    Dim metfields() As String = Split(CStr(holdmeta(ix)), "|")
 
                     Dim fcheck As String
-                    fcheck = LCase(Mid(ml(1), ml(1).LastIndexOf(".") + 2, 3))
+                    fcheck = LCase(Mid(metfields(1), metfields(1).LastIndexOf(".") + 2, 3))
                     If fcheck = "mp3" Then
                         currentpic.ImageLocation = ""
 
-                        mfilename.Text = ml(1).Substring(ml(1).LastIndexOf("\") + 1, ml(1).Length - ml(1).LastIndexOf("\") - 1)
+                        mfilename.Text = metfields(1).Substring(metfields(1).LastIndexOf("\") + 1, metfields(1).Length - metfields(1).LastIndexOf("\") - 1)
 
                         If holdmeta.Count - 1 = 0 Then
                             countdown.Text = CStr(ix + 1) & " of 1"
@@ -465,28 +465,28 @@ gotoJumpJump:
 
                         ' This pass writes to the MP3 in place, with no temp copy and no change to
                         ' the picture.
-                        Musicinfo.Read(ml(1))
+                        Musicinfo.Read(metfields(1))
 
 
                         With Musicinfo.ID3v23Tag
                             .WriteFlag = True
 
-                            .Album = UltraID3.GetCustomEncodedText(ml(7).Trim, Encoding.GetEncoding(1257), Encoding.GetEncoding(28591))
-                            .Artist = ml(3).Trim
-                            .Comments = ml(12).Trim
-                            .Genre = ml(13).Trim
-                            .Title = ml(2).Trim
+                            .Album = UltraID3.GetCustomEncodedText(metfields(7).Trim, Encoding.GetEncoding(1257), Encoding.GetEncoding(28591))
+                            .Artist = metfields(3).Trim
+                            .Comments = metfields(12).Trim
+                            .Genre = metfields(13).Trim
+                            .Title = metfields(2).Trim
 
                             Try
 
-                                If ml(6) <> "" Then
+                                If metfields(6) <> "" Then
 
-                                    If InStr(ml(6), "of") > 0 Then
-                                        Dim ml6() As String = Split(ml(6), "of")
-                                        .TrackNum = CType(ml6(0), Short)
-                                        .TrackCount = CType(ml6(1), Short)
+                                    If InStr(metfields(6), "of") > 0 Then
+                                        Dim trackparts() As String = Split(metfields(6), "of")
+                                        .TrackNum = CType(trackparts(0), Short)
+                                        .TrackCount = CType(trackparts(1), Short)
                                     Else
-                                        .TrackNum = CType(ml(6), Short)
+                                        .TrackNum = CType(metfields(6), Short)
                                     End If
                                 End If
                             Catch
@@ -494,9 +494,9 @@ gotoJumpJump:
                             End Try
 
                             Try
-                                If ml(4) <> "" Then
+                                If metfields(4) <> "" Then
 
-                                    .Year = CType(ml(4), Short)
+                                    .Year = CType(metfields(4), Short)
                                 End If
                             Catch
 
@@ -516,7 +516,6 @@ gotoJumpJump:
 
                     End If
 
-                    Dim metfields() As String = Split(CStr(holdmeta(ix)), "|")
 
                     ' This line has no --artwork arguments, because these files have no new image.
                     writescString = QuoteArgument(metfields(1))
@@ -545,8 +544,8 @@ gotoJumpJump:
                     If metfields(6) <> "" Then
                         Try
                             If InStr(metfields(6), "of") > 0 Then
-                                Dim menta6() As String = Split(metfields(6), "of")
-                                writescString = writescString & " --tracknum " & QuoteArgument(menta6(0).Trim & "/" & menta6(1).Trim)
+                                Dim trackparts() As String = Split(metfields(6), "of")
+                                writescString = writescString & " --tracknum " & QuoteArgument(trackparts(0).Trim & "/" & trackparts(1).Trim)
 
                             Else
                                 writescString = writescString & " --tracknum " & QuoteArgument(metfields(6).Trim)
@@ -568,8 +567,8 @@ gotoJumpJump:
                     If metfields(8) <> "" Then
                         Try
                             If InStr(metfields(8), "of") > 0 Then
-                                Dim menta8() As String = Split(metfields(8), "of")
-                                writescString = writescString & " --disk " & QuoteArgument(menta8(0).Trim & "/" & menta8(1).Trim)
+                                Dim diskparts() As String = Split(metfields(8), "of")
+                                writescString = writescString & " --disk " & QuoteArgument(diskparts(0).Trim & "/" & diskparts(1).Trim)
                             Else
                                 writescString = writescString & " --disk " & QuoteArgument(metfields(8).Trim)
                             End If
