@@ -16,8 +16,7 @@ Partial Public Class Form1
 
 
     Public Function xmlreadmore(ByVal url)
-        Dim res As String = url
-        Dim request As System.Net.WebRequest = WebRequest.Create(res)
+        Dim request As System.Net.WebRequest = WebRequest.Create(url)
         Dim reponse As WebResponse = request.GetResponse
         Dim resStream As Stream = reponse.GetResponseStream
         Dim encode As System.Text.Encoding = System.Text.Encoding.GetEncoding("utf-8")
@@ -26,9 +25,8 @@ Partial Public Class Form1
         rea.Close()
         request.Abort()
         reponse.Close()
-        Dim xmlstring2 As String = xmlstring
         Dim gotimage1 As String()
-        gotimage1 = Split(xmlstring2, "image size=""extralarge"">")
+        gotimage1 = Split(xmlstring, "image size=""extralarge"">")
         Try
             Dim gotimage11 As String()
             gotimage11 = Split(gotimage1(1), "</image>")
@@ -53,7 +51,7 @@ Partial Public Class Form1
                     Dim myWebClient As New WebClient
                     Dim myImageBuffer() As Byte = myWebClient.DownloadData(gotimage11(0))
 
-                    PicCatch.Image = DrawReflection(New Bitmap(New IO.MemoryStream(New System.Net.WebClient().DownloadData(gotimage11(0)))), Color.Black)
+                    PicCatch.Image = DrawReflection(New Bitmap(New IO.MemoryStream(myImageBuffer)), Color.Black)
 
                     PicCatch.Name = gotimage11(0)
                     PicCatch.SizeMode = PictureBoxSizeMode.Zoom
@@ -93,7 +91,7 @@ Partial Public Class Form1
         Dim Metalbum As String = String.Empty
         Try
             Dim gotalbum1 As String()
-            gotalbum1 = Split(xmlstring2, "<title>")
+            gotalbum1 = Split(xmlstring, "<title>")
             Dim gotalbum11 As String()
             gotalbum11 = Split(gotalbum1(1), "</title>")
             If AudioID = False And AutoAudio = False Then
@@ -110,7 +108,7 @@ Partial Public Class Form1
         Try
 
             Dim gottrack1 As String()
-            gottrack1 = Split(xmlstring2, "album position=")
+            gottrack1 = Split(xmlstring, "album position=")
             Dim gottrack11 As String()
             gottrack11 = Split(gottrack1(1), """")
             If Len(gottrack11(1)) = 1 Then
@@ -129,11 +127,9 @@ Partial Public Class Form1
         Catch
         End Try
         Dim Metagenre As String = String.Empty
-        Dim Metagenre2 As String = String.Empty
-        Dim Metagenre22 As String = String.Empty
         Try
             Dim gotgenre1 As String()
-            gotgenre1 = Split(xmlstring2, "<tag>")
+            gotgenre1 = Split(xmlstring, "<tag>")
             Dim gotgenre11 As String()
             gotgenre11 = Split(gotgenre1(1), "</name>")
             If AudioID = False And AutoAudio = False Then
@@ -151,10 +147,8 @@ Partial Public Class Form1
 
                 ' The genre of the field this look-up fills is split, as in the branches below.
                 If AudioID = False And AutoAudio = False Then
-                    Metagenre2 = M_Genre.Text
                     gotgenre12 = Split(M_Genre.Text, "-")
                 ElseIf AutoAudio = False Then
-                    Metagenre22 = AFI_GENRE.Text
                     gotgenre12 = Split(AFI_GENRE.Text, "-")
                 Else
                     gotgenre12 = Split(Metagenre, "-")
@@ -200,13 +194,11 @@ Partial Public Class Form1
                 If AudioID = False And AutoAudio = False Then
 
 
-                    Metagenre2 = M_Genre.Text
 
                     gotgenre12 = Split(M_Genre.Text, " ")
                 ElseIf AutoAudio = False Then
 
 
-                    Metagenre22 = AFI_GENRE.Text
                     gotgenre12 = Split(AFI_GENRE.Text, " ")
                 Else
                     gotgenre12 = Split(Metagenre, " ")
@@ -278,7 +270,7 @@ Partial Public Class Form1
         Dim Metayear As String = String.Empty
         Try
             Dim gotyear1 As String()
-            gotyear1 = Split(xmlstring2, "<published>")
+            gotyear1 = Split(xmlstring, "<published>")
             Dim gotyear12 As String()
             gotyear12 = Split(gotyear1(1), "</published>")
             Try
@@ -314,7 +306,7 @@ Partial Public Class Form1
         Try
 
             Dim descr As String()
-            descr = Split(xmlstring2, "<![CDATA[")
+            descr = Split(xmlstring, "<![CDATA[")
             Dim descr1 As String()
             descr1 = Split(descr(1), "]]")
 
