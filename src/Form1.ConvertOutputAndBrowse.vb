@@ -193,7 +193,7 @@ Partial Public Class Form1
             End With
             Dim sOutput As String = oProcess.StandardOutput.ReadToEnd()
             oProcess.Dispose()
-            Dim lines() As String = Split(sOutput, Chr(10))
+            Dim lines() As String = Split(sOutput, vbLf)
 
             Dim tempLine As String
             Dim tempLineLeft4 As String
@@ -219,7 +219,7 @@ Partial Public Class Form1
                         If Strings.Left(tempLine, 4) = "matr" Then
                             tempLine = ("mkv  " & tempLine)
                         End If
-                        MediaFormat.Items.Add(Trim(Replace(tempLine, Chr(10), "")))
+                        MediaFormat.Items.Add(Trim(Replace(tempLine, vbLf, "")))
                     Case Else
                 End Select
             Next i
@@ -239,7 +239,7 @@ Partial Public Class Form1
             End With
             Dim sOutput As String = oProcess.StandardOutput.ReadToEnd()
             oProcess.Dispose()
-            Dim lines() As String = Split(sOutput, Chr(10))
+            Dim lines() As String = Split(sOutput, vbLf)
 
             Dim tempLine As String
             Dim i As Integer
@@ -252,7 +252,7 @@ Partial Public Class Form1
                 If Strings.Left(tempLine, 3) = "asf" Then
                     tempLine = tempLine & "/WMV"
                 End If
-                MediaFormat.Items.Add(Trim(Replace(tempLine, Chr(10), "")))
+                MediaFormat.Items.Add(Trim(Replace(tempLine, vbLf, "")))
             Next i
             commonfilter.Text = "Common Formats"
         End If

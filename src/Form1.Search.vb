@@ -461,14 +461,14 @@ Partial Public Class Form1
                         AddHandler pb2.MouseEnter, AddressOf FlowQuick_MouseEnter
 
 
-                        ' Chr(13) breaks the tooltip into lines.
-                        thumb_tip.SetToolTip(pb2, reader("genre") & Chr(13) & reader("rated") & Chr(13) & reader("yearmade") & Chr(13) & reader("director") & Chr(13) & Chr(13) & "-Click for More...")
+                        ' vbCr breaks the tooltip into lines.
+                        thumb_tip.SetToolTip(pb2, reader("genre") & vbCr & reader("rated") & vbCr & reader("yearmade") & vbCr & reader("director") & vbCr & vbCr & "-Click for More...")
                         thumb_tip.SetToolTip(thumbnail, _
-                        "" & filen & Chr(13) & _
-                        "Size: " & GetMediaInfo(fileloc, 1) & Chr(13) & _
-                        "Duration: " & reader("runtime") & Chr(13) & Chr(13) & _
-                        "-Click for Details" & Chr(13) & Chr(13) & _
-                        "-Double Click to Play" & Chr(13) & Chr(13) & _
+                        "" & filen & vbCr & _
+                        "Size: " & GetMediaInfo(fileloc, 1) & vbCr & _
+                        "Duration: " & reader("runtime") & vbCr & vbCr & _
+                        "-Click for Details" & vbCr & vbCr & _
+                        "-Double Click to Play" & vbCr & vbCr & _
                         "-Right Click for More..." _
                         )
 
@@ -524,7 +524,7 @@ Partial Public Class Form1
                     thumbnail.Name = fileloc
                     thumbnail.Tag = query
 
-                    thumb_tip.SetToolTip(thumbnail, "Path: " & fileloc & Chr(13) & Chr(13) & "-File does not exists")
+                    thumb_tip.SetToolTip(thumbnail, "Path: " & fileloc & vbCr & vbCr & "-File does not exists")
 
                     If Me.FoundMediaTN.InvokeRequired Then
                         Dim d As New UpdatePictureBoxDelegate(AddressOf UpdatePictureBoxSearch)
@@ -538,7 +538,7 @@ Partial Public Class Form1
                     pb2.BorderStyle = BorderStyle.FixedSingle
                     pb2.Name = fileloc
                     pb2.Tag = query
-                    thumb_tip.SetToolTip(pb2, "Path: " & fileloc & Chr(13) & Chr(13) & "-File does not exists")
+                    thumb_tip.SetToolTip(pb2, "Path: " & fileloc & vbCr & vbCr & "-File does not exists")
 
                     If Me.FlowQuick.InvokeRequired Then
                         Dim d As New UpdatePictureBoxDelegate(AddressOf UpdatePictureBoxSearchMini)
