@@ -212,15 +212,15 @@ Partial Public Class Form1
                     AA_Name = ""
                     AA_AlbumArtist = ""
                 Else
-                    Me.Name = selectname
-                    Me.Name = System.IO.Path.GetFileName(Me.Name)
+                    Dim title As String = selectname
+                    title = System.IO.Path.GetFileName(title)
                     ' A file name without "." throws here. This line and the first request below
                     ' are outside the Try, so such an error or a failed request ends the loop.
-                    Me.Name = Me.Name.Substring(0, Me.Name.LastIndexOf("."))
+                    title = title.Substring(0, title.LastIndexOf("."))
 
 
                     ''''IMDB COVERS
-                    Dim movielink As String = "http://www.imdb.com/find?ref_=nv_sr_fn&q=" + System.Web.HttpUtility.UrlEncode(Me.Name) + "&s=all"
+                    Dim movielink As String = "http://www.imdb.com/find?ref_=nv_sr_fn&q=" + System.Web.HttpUtility.UrlEncode(title) + "&s=all"
 
                     Dim httpimdb As System.Net.WebRequest
                     Dim imdbresp As System.Net.WebResponse
@@ -318,7 +318,7 @@ Partial Public Class Form1
                             mymovie2 = Split(extractimdb2(1), "/>", , CompareMethod.Binary)
                             holdart.Add(Trim(Replace(mymovie2(0), """", "")) & "|" & selectname)
                             If covermetadata = True Then
-                                LookupName = Me.Name
+                                LookupName = title
                                 GetAppleJSON()
                             End If
                             Dim rectangle As System.Drawing.Rectangle

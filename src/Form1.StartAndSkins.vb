@@ -168,8 +168,8 @@ Partial Public Class Form1
             If InStr(f, "v6") > 0 Then installnet = True
         Next
         If installnet = False Then
-            Dim messs As Integer = MsgBox("It is recommended that you install .NET framework 3.5 or later." & vbLf & "Click Yes to download installer file.", MsgBoxStyle.Information + MsgBoxStyle.YesNo, "Install .NET Framework")
-            If messs = vbYes Then System.Diagnostics.Process.Start("http://www.vendor.example/redistributables/dotNetFx35setup.exe") Else MsgBox("Applicatioin may not function properly.", MsgBoxStyle.Exclamation, "Warning")
+            Dim installreply As Integer = MsgBox("It is recommended that you install .NET framework 3.5 or later." & vbLf & "Click Yes to download installer file.", MsgBoxStyle.Information + MsgBoxStyle.YesNo, "Install .NET Framework")
+            If installreply = vbYes Then System.Diagnostics.Process.Start("http://www.vendor.example/redistributables/dotNetFx35setup.exe") Else MsgBox("Applicatioin may not function properly.", MsgBoxStyle.Exclamation, "Warning")
         End If
 
         Me.WindowState = FormWindowState.Maximized
