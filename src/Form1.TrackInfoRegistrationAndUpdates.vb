@@ -479,8 +479,8 @@ Partial Public Class Form1
             For i As Integer = 0 To ftpdir.Length - 1
                 If ftpdir(i).Contains(".txt") Then
                     ' Only a version above the current one is offered, wherever it is listed.
-                    If Val(Mid(ftpdir(i).ToString(), 1, Len(ftpdir(i)) - 4)) > Val(currver) Then
-                        updateout = Mid(ftpdir(i).ToString(), 1, Len(ftpdir(i)) - 4)
+                    If Val(Mid(ftpdir(i), 1, Len(ftpdir(i)) - 4)) > Val(currver) Then
+                        updateout = Mid(ftpdir(i), 1, Len(ftpdir(i)) - 4)
                         updateav = True
                     End If
 
